@@ -1,0 +1,53 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents chkSSL As System.Windows.Forms.CheckBox
+    Friend WithEvents TabMainPageBTKuldendoNevjegyek As System.Windows.Forms.TabPage
+    Friend WithEvents btnNevjegyUzenetModositas As System.Windows.Forms.Button
+    Friend WithEvents btnUjNevjegyUzenet As System.Windows.Forms.Button
+    Friend WithEvents lstNevjegyUzenetek As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader45 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader47 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader48 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader49 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader50 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader46 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents oTableLayoutPanel As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblJelenlevoEszkozokSzama As System.Windows.Forms.Label
+    Friend WithEvents lblBDDeviceSearchingProgress As System.Windows.Forms.Label
+    Friend WithEvents oTableLayoutPanelProcesses As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents oTableLayoutPanelTextMessages As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents oTableLayoutPanelPictureMessages As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents oTableLayoutPanelMp3Messages As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents oTableLayoutPanelBusinessCard As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnSaveMessageSendingSettings As System.Windows.Forms.Button
+    Friend WithEvents chkUzenetElutasitasFigyelembeVetel As System.Windows.Forms.CheckBox
+    Friend WithEvents TabMainPageBTKuldendoKozonsegesFileok As System.Windows.Forms.TabPage
+    Friend WithEvents TableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lstKozonsegesFileUzenetek As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader51 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader52 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader53 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader54 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader55 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader56 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents TableLayoutPanel6 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnUjKuldendoCommonFile As System.Windows.Forms.Button
+    Friend WithEvents btnCommonFileModositasa As System.Windows.Forms.Button
+    Friend WithEvents btnRestartCampaign As System.Windows.Forms.Button
+    Friend WithEvents btnSzovegesUzenetTorlese As System.Windows.Forms.Button
+    Friend WithEvents btnKepesUzenetTorlese As System.Windows.Forms.Button
+    Friend WithEvents btnHangUzenetTorles As System.Windows.Forms.Button
+    Friend WithEvents btnNevjegyUzenetTorles As System.Windows.Forms.Button
+    Friend WithEvents btnCommonFileTorles As System.Windows.Forms.Button
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnHelp As System.Windows.Forms.Button
+    Friend WithEvents btnPayment As System.Windows.Forms.Button
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+End Class
