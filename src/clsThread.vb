@@ -5,6 +5,15 @@ Imports System.Threading
 ''' </summary>
 Public MustInherit Class clsThread
 
+    ''' <summary>
+    ''' What clsBTClient.SendFile returns: OK is the OBEX success code of a finished push, AtmenetiHiba a
+    ''' push that failed or was refused.
+    ''' </summary>
+    Public Enum enuThreadStatusz
+        OK = &HA0
+        AtmenetiHiba = -1
+    End Enum
+
     Protected moThread As Thread
     Protected bStopRequest As Boolean = False
     Public moException As System.Exception
