@@ -263,6 +263,9 @@ Public Class clsBTExplorer
             ' belongs to this run and not to id 0.
             moThreadMasterBTUzenetKuldes.miBTExplorerInditasEsemenyId = miInditasiEsemenyId
             moThreadMasterBTUzenetKuldes.Start()
+            moThreadMasterBTUzenetFogadas.miBTExplorerInditasEsemenyId = miInditasiEsemenyId
+            moThreadMasterBTUzenetFogadas.Start()
+            moThreadFogadottSzovegesUzenetekFutoText.Start()
 
         Catch ex As Exception
             Throw New Exception(Me.GetType.ToString & ".StartExplorer}" & ex.Message)

@@ -347,10 +347,9 @@ Partial Public Class clsDatabase
                 retBTHangUzenet.lFileSize = oReader.GetInt32(3)
                 retBTHangUzenet.oHangFile = CType(oReader.GetValue(4), Byte())
                 retBTHangUzenet.dtErvenyessegKezdete = Date.FromOADate(CDbl(oReader.GetValue(5)))
-                ' Unlike the other message loaders, this one moves the stored end one day later: a
-                ' stored 10.0 becomes 11.0. OsszesKuldhetoHangUzenet applies the same +1, so both
-                ' sound readers agree with each other.
-                retBTHangUzenet.dtErvenyessegVege = Date.FromOADate(CDbl(oReader.GetValue(6))).AddDays(1)
+                ' The same one-day-earlier shift as the other message loaders: a stored 10.0
+                ' becomes 9.0. OsszesKuldhetoHangUzenet applies the same -1.
+                retBTHangUzenet.dtErvenyessegVege = Date.FromOADate(CDbl(oReader.GetValue(6))).AddDays(-1)
                 retBTHangUzenet.bAktiv = CBool(oReader.GetValue(7))
                 If TypeOf (oReader.GetValue(8)) Is DBNull Then
                     retBTHangUzenet.iPartnerId = 0
@@ -614,9 +613,9 @@ Partial Public Class clsDatabase
                 oBTHangUzenet.sFileName = oReader.GetString(2)
                 oBTHangUzenet.lFileSize = oReader.GetInt32(3)
                 oBTHangUzenet.dtErvenyessegKezdete = Date.FromOADate(CDbl(oReader.GetValue(4)))
-                ' The end date is moved one day later, as in GetHangUzenet: a stored 20.25 becomes
-                ' 21.25, keeping the time of day.
-                oBTHangUzenet.dtErvenyessegVege = Date.FromOADate(CDbl(oReader.GetValue(5))).AddDays(1)
+                ' The end date is moved one day earlier, as in GetHangUzenet: a stored 20.25
+                ' becomes 19.25, keeping the time of day.
+                oBTHangUzenet.dtErvenyessegVege = Date.FromOADate(CDbl(oReader.GetValue(5))).AddDays(-1)
                 oBTHangUzenet.bAktiv = CBool(oReader.GetValue(6))
                 If TypeOf (oReader.GetValue(7)) Is DBNull Then
                     oBTHangUzenet.iPartnerId = 0
@@ -643,6 +642,36 @@ Partial Public Class clsDatabase
             oColBTHangUzenetek = Nothing
         Catch ex As Exception
             Throw New Exception(Me.GetType.ToString & ".OsszesKuldhetoHangUzenet}" & ex.Message)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Lists the requestable sounds (BTKerhetoHangUzenetek, filled by InsertUjKerhetoHangUzenet),
+    ''' read as OsszesKuldhetoHangUzenet reads the sendable ones; that table has no partner,
+    ''' visible id or Torolt column. The id is the number a phone asks for with "MP3 n".
+    ''' </summary>
+    Public Function OsszesKerhetoHangUzenet() As colBTHangUzenetek
+        Try
+            Dim oColBTHangUzenetek As New colBTHangUzenetek
+            Dim oCommand As SQLiteCommand = moConnection.CreateCommand()
+            oCommand.CommandText = "SELECT HangUzenetId, HangUzenetMegjegyzes, FileName, FileSize, ErvenyessegKezdete, ErvenyessegVege, Aktiv FROM BTKerhetoHangUzenetek"
+            Dim oReader As SQLiteDataReader = oCommand.ExecuteReader()
+            Dim oBTHangUzenet As clsBTHangUzenet
+            While oReader.Read
+                oBTHangUzenet = New clsBTHangUzenet
+                oBTHangUzenet.iUzenetId = oReader.GetInt32(0)
+                oBTHangUzenet.sHangUzenetMegjegyzes = oReader.GetString(1)
+                oBTHangUzenet.sFileName = oReader.GetString(2)
+                oBTHangUzenet.lFileSize = oReader.GetInt32(3)
+                oBTHangUzenet.dtErvenyessegKezdete = Date.FromOADate(CDbl(oReader.GetValue(4)))
+                oBTHangUzenet.dtErvenyessegVege = Date.FromOADate(CDbl(oReader.GetValue(5))).AddDays(-1)
+                oBTHangUzenet.bAktiv = CBool(oReader.GetValue(6))
+                oColBTHangUzenetek.Add(oBTHangUzenet, "#" & oBTHangUzenet.iUzenetId)
+            End While
+            oReader.Close()
+            OsszesKerhetoHangUzenet = oColBTHangUzenetek
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".OsszesKerhetoHangUzenet}" & ex.Message)
         End Try
     End Function
 

@@ -1,7 +1,33 @@
 Partial Public Class clsDatabase
 
+    ''' <summary>
+    ''' Returns the oldest unanswered request (Statusz 0) of this phone for a requestable sound that
+    ''' exists, is active and is valid now, or Nothing. The sound comes from BTKerhetoHangUzenetek
+    ''' with the request id in iHangUzenetKeresId; its file name without the extension is the
+    ''' visible id, the name the phone receives it under.
+    ''' </summary>
     Public Function GetKuldendoKertHangUzenet(ByVal sBTDeviceAddress As String) As clsBTHangUzenet
         Try
+            Dim oCommand As Data.SQLite.SQLiteCommand = moConnection.CreateCommand()
+            oCommand.CommandText = "SELECT BTKertHangUzenetek.HangUzenetKeresId, BTKerhetoHangUzenetek.HangUzenetId, " & _
+                "BTKerhetoHangUzenetek.FileName, BTKerhetoHangUzenetek.HangFile " & _
+                "FROM BTKertHangUzenetek INNER JOIN BTKerhetoHangUzenetek ON BTKertHangUzenetek.KertHangUzenetId = BTKerhetoHangUzenetek.HangUzenetId " & _
+                "WHERE BTKertHangUzenetek.BTDeviceAddress = @BTDeviceAddress AND BTKertHangUzenetek.Statusz = 0 AND BTKerhetoHangUzenetek.Aktiv <> 0 " & _
+                "AND BTKerhetoHangUzenetek.ErvenyessegKezdete <= @Most AND BTKerhetoHangUzenetek.ErvenyessegVege >= @Most " & _
+                "ORDER BY BTKertHangUzenetek.HangUzenetKeresId LIMIT 1"
+            oCommand.Parameters.AddWithValue("@BTDeviceAddress", sBTDeviceAddress)
+            oCommand.Parameters.AddWithValue("@Most", Now.ToOADate)
+            Dim oReader As Data.SQLite.SQLiteDataReader = oCommand.ExecuteReader()
+            GetKuldendoKertHangUzenet = Nothing
+            If oReader.Read Then
+                GetKuldendoKertHangUzenet = New clsBTHangUzenet
+                GetKuldendoKertHangUzenet.iHangUzenetKeresId = oReader.GetInt32(0)
+                GetKuldendoKertHangUzenet.iUzenetId = oReader.GetInt32(1)
+                GetKuldendoKertHangUzenet.sFileName = oReader.GetString(2)
+                GetKuldendoKertHangUzenet.oHangFile = CType(oReader.GetValue(3), Byte())
+                GetKuldendoKertHangUzenet.sVisibleId = IO.Path.GetFileNameWithoutExtension(GetKuldendoKertHangUzenet.sFileName)
+            End If
+            oReader.Close()
         Catch ex As Exception
             ' Every method wraps failures in the same way. It throws a new plain Exception whose
             ' message is the runtime type name, a dot, the method name, a "}" and then the
@@ -11,17 +37,53 @@ Partial Public Class clsDatabase
         End Try
     End Function
 
+    ''' <summary>
+    ''' Returns the reply to this phone's oldest unanswered control message (Statusz 0), or
+    ''' Nothing. The reply's text is the command as received, so the phone sees which command was
+    ''' taken; iUzenetId stays 0 (no stored text) and iFogadottVezerloUzenetId names the message.
+    ''' </summary>
     Public Function GetVezerloUzenetreKuldendoSzovegesValaszUzenet(ByVal sBTDeviceAddress As String) As clsBTSzovegesUzenet
         Try
+            Dim oCommand As Data.SQLite.SQLiteCommand = moConnection.CreateCommand()
+            oCommand.CommandText = "SELECT FogadottVezerloUzenetId, VezerloUzenet FROM BTFogadottVezerloUzenetek " & _
+                "WHERE BTDeviceAddress = @BTDeviceAddress AND Statusz = 0 ORDER BY FogadottVezerloUzenetId LIMIT 1"
+            oCommand.Parameters.AddWithValue("@BTDeviceAddress", sBTDeviceAddress)
+            Dim oReader As Data.SQLite.SQLiteDataReader = oCommand.ExecuteReader()
+            GetVezerloUzenetreKuldendoSzovegesValaszUzenet = Nothing
+            If oReader.Read Then
+                GetVezerloUzenetreKuldendoSzovegesValaszUzenet = New clsBTSzovegesUzenet
+                GetVezerloUzenetreKuldendoSzovegesValaszUzenet.iFogadottVezerloUzenetId = oReader.GetInt32(0)
+                GetVezerloUzenetreKuldendoSzovegesValaszUzenet.sUzenetSzovege = oReader.GetString(1)
+                GetVezerloUzenetreKuldendoSzovegesValaszUzenet.sVisibleId = "CMD"
+            End If
+            oReader.Close()
         Catch ex As Exception
             Throw New Exception(Me.GetType.ToString & ".GetVezerloUzenetreKuldendoSzovegesValaszUzenet}" & ex.Message)
         End Try
     End Function
 
+    ''' <summary>
+    ''' Returns the result of this phone's oldest unanswered partner search (BTStatusz 0) as a text
+    ''' to send, or Nothing. The text is the stored result, e.g. " [PIZZA] - Name1, Name2";
+    ''' iUzenetId stays 0 and iPartnerKeresesEredmenyId names the search result.
+    ''' </summary>
     Public Function GetKeresesreAdottKuldendoSzovegesValaszUzenet(ByVal sBTDeviceAddress As String) As clsBTSzovegesUzenet
         Try
+            Dim oCommand As Data.SQLite.SQLiteCommand = moConnection.CreateCommand()
+            oCommand.CommandText = "SELECT BTKeresesiEredmenyId, BTKeresesiEredmeny FROM BTPartnerKeresesiEredmenyek " & _
+                "WHERE BTDeviceAddress = @BTDeviceAddress AND BTStatusz = 0 ORDER BY BTKeresesiEredmenyId LIMIT 1"
+            oCommand.Parameters.AddWithValue("@BTDeviceAddress", sBTDeviceAddress)
+            Dim oReader As Data.SQLite.SQLiteDataReader = oCommand.ExecuteReader()
+            GetKeresesreAdottKuldendoSzovegesValaszUzenet = Nothing
+            If oReader.Read Then
+                GetKeresesreAdottKuldendoSzovegesValaszUzenet = New clsBTSzovegesUzenet
+                GetKeresesreAdottKuldendoSzovegesValaszUzenet.iPartnerKeresesEredmenyId = oReader.GetInt32(0)
+                GetKeresesreAdottKuldendoSzovegesValaszUzenet.sUzenetSzovege = oReader.GetString(1)
+                GetKeresesreAdottKuldendoSzovegesValaszUzenet.sVisibleId = "KERESES"
+            End If
+            oReader.Close()
         Catch ex As Exception
-            Throw New Exception(Me.GetType.ToString & ".GetKuldendoKertHangUzenet}" & ex.Message)
+            Throw New Exception(Me.GetType.ToString & ".GetKeresesreAdottKuldendoSzovegesValaszUzenet}" & ex.Message)
         End Try
     End Function
 
@@ -585,6 +647,236 @@ Partial Public Class clsDatabase
             oCommand = Nothing
         Catch ex As Exception
             Throw New Exception(Me.GetType.ToString & ".SaveSikeresSzovegesUzenetFogadas}" & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Next max+1 id of a table whose ids the code assigns; 1 on an empty table.
+    ''' </summary>
+    Private Function GetKovetkezoId(ByVal sTabla As String, ByVal sIdOszlop As String) As Integer
+        Try
+            Dim oCommand As Data.SQLite.SQLiteCommand = moConnection.CreateCommand()
+            oCommand.CommandText = "select max(" & sIdOszlop & ") from " & sTabla
+            Dim vActualMaxId As Object = oCommand.ExecuteScalar
+            If TypeOf vActualMaxId Is System.DBNull Then Return 1
+            Return CInt(vActualMaxId) + 1
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".GetKovetkezoId}" & ex.Message)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Id of the next message of one kind (sUzenetTipus: Szoveges, Kepes, Hang, Nevjegy or
+    ''' KozonsegesFile) due for the phone, or -1: not deleted, active, started and not past its
+    ''' stored end (the midnight after the last valid day, so the whole last day counts, as the
+    ''' lists colour it), not in the phone's BTElkuldott rows and, when
+    ''' bUzenetElutasitasokFigyelembeVetele is set, not in its BTVisszaUtasitott rows. Lowest id
+    ''' first.
+    ''' </summary>
+    Private Function GetKuldendoUzenetId(ByVal sUzenetTipus As String, ByVal sBTDeviceAddress As String, ByVal bUzenetElutasitasokFigyelembeVetele As Boolean) As Integer
+        Try
+            Dim sId As String = sUzenetTipus & "UzenetId"
+            Dim oCommand As Data.SQLite.SQLiteCommand = moConnection.CreateCommand()
+            oCommand.CommandText = "SELECT " & sId & " FROM BTKuldheto" & sUzenetTipus & "Uzenetek " & _
+                "WHERE Torolt <> 1 AND Aktiv <> 0 AND ErvenyessegKezdete <= @Most AND ErvenyessegVege >= @Most " & _
+                "AND " & sId & " NOT IN (SELECT " & sId & " FROM BTElkuldott" & sUzenetTipus & "Uzenetek WHERE BTDeviceAddress = @BTDeviceAddress) "
+            If bUzenetElutasitasokFigyelembeVetele Then
+                oCommand.CommandText &= "AND " & sId & " NOT IN (SELECT " & sId & " FROM BTVisszaUtasitott" & sUzenetTipus & "Uzenetek WHERE BTDeviceAddress = @BTDeviceAddress) "
+            End If
+            oCommand.CommandText &= "ORDER BY " & sId & " LIMIT 1"
+            oCommand.Parameters.AddWithValue("@Most", Now.ToOADate)
+            oCommand.Parameters.AddWithValue("@BTDeviceAddress", sBTDeviceAddress)
+            Dim vId As Object = oCommand.ExecuteScalar
+            If vId Is Nothing Then Return -1
+            Return CInt(vId)
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".GetKuldendoUzenetId}" & ex.Message)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The text due for the phone: first a pending partner-search result, then a pending control
+    ''' message reply, then the next campaign text (see GetKuldendoUzenetId), or Nothing.
+    ''' </summary>
+    Public Function GetKuldendoSzovegesUzenet(ByVal sBTDeviceAddress As String, ByVal bUzenetElutasitasokFigyelembeVetele As Boolean) As clsBTSzovegesUzenet
+        Try
+            GetKuldendoSzovegesUzenet = GetKeresesreAdottKuldendoSzovegesValaszUzenet(sBTDeviceAddress)
+            If GetKuldendoSzovegesUzenet Is Nothing Then GetKuldendoSzovegesUzenet = GetVezerloUzenetreKuldendoSzovegesValaszUzenet(sBTDeviceAddress)
+            If GetKuldendoSzovegesUzenet Is Nothing Then
+                Dim iSzovegesUzenetId As Integer = GetKuldendoUzenetId("Szoveges", sBTDeviceAddress, bUzenetElutasitasokFigyelembeVetele)
+                If iSzovegesUzenetId >= 0 Then GetKuldendoSzovegesUzenet = GetSzovegesUzenet(iSzovegesUzenetId)
+            End If
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".GetKuldendoSzovegesUzenet}" & ex.Message)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The next picture due for the phone (see GetKuldendoUzenetId), loaded whole, or Nothing.
+    ''' </summary>
+    Public Function GetKuldendoKepesUzenet(ByVal sBTDeviceAddress As String, ByVal bUzenetElutasitasokFigyelembeVetele As Boolean) As clsBTKepesUzenet
+        Try
+            Dim iKepesUzenetId As Integer = GetKuldendoUzenetId("Kepes", sBTDeviceAddress, bUzenetElutasitasokFigyelembeVetele)
+            If iKepesUzenetId < 0 Then Return Nothing
+            Return GetKepesUzenet(iKepesUzenetId)
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".GetKuldendoKepesUzenet}" & ex.Message)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The sound due for the phone: first a pending request (GetKuldendoKertHangUzenet), then the
+    ''' next campaign sound (see GetKuldendoUzenetId), or Nothing.
+    ''' </summary>
+    Public Function GetKuldendoHangUzenet(ByVal sBTDeviceAddress As String, ByVal bUzenetElutasitasokFigyelembeVetele As Boolean) As clsBTHangUzenet
+        Try
+            GetKuldendoHangUzenet = GetKuldendoKertHangUzenet(sBTDeviceAddress)
+            If GetKuldendoHangUzenet Is Nothing Then
+                Dim iHangUzenetId As Integer = GetKuldendoUzenetId("Hang", sBTDeviceAddress, bUzenetElutasitasokFigyelembeVetele)
+                If iHangUzenetId >= 0 Then GetKuldendoHangUzenet = GetHangUzenet(iHangUzenetId)
+            End If
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".GetKuldendoHangUzenet}" & ex.Message)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The next contact card due for the phone (see GetKuldendoUzenetId), loaded whole, or Nothing.
+    ''' </summary>
+    Public Function GetKuldendoNevjegyUzenet(ByVal sBTDeviceAddress As String, ByVal bUzenetElutasitasokFigyelembeVetele As Boolean) As clsBTNevjegyUzenet
+        Try
+            Dim iNevjegyUzenetId As Integer = GetKuldendoUzenetId("Nevjegy", sBTDeviceAddress, bUzenetElutasitasokFigyelembeVetele)
+            If iNevjegyUzenetId < 0 Then Return Nothing
+            Return GetNevjegyUzenet(iNevjegyUzenetId)
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".GetKuldendoNevjegyUzenet}" & ex.Message)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The next common file due for the phone (see GetKuldendoUzenetId), loaded whole, or Nothing.
+    ''' </summary>
+    Public Function GetKuldendoKozonsegesFileUzenet(ByVal sBTDeviceAddress As String, ByVal bUzenetElutasitasokFigyelembeVetele As Boolean) As clsBTKozonsegesFileUzenet
+        Try
+            Dim iKozonsegesFileUzenetId As Integer = GetKuldendoUzenetId("KozonsegesFile", sBTDeviceAddress, bUzenetElutasitasokFigyelembeVetele)
+            If iKozonsegesFileUzenetId < 0 Then Return Nothing
+            Return GetKozonsegesFileUzenet(iKozonsegesFileUzenetId)
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".GetKuldendoKozonsegesFileUzenet}" & ex.Message)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Records a delivery of one kind as SaveSikeresSzovegesUzenetKuldes records a text: max+1
+    ''' send id, run id, message id, address and the time as OADate.
+    ''' </summary>
+    Private Sub SaveSikeresUzenetKuldes(ByVal sUzenetTipus As String, ByVal sBTDeviceAddress As String, ByVal iUzenetId As Integer, ByVal iBTExplorerInditasiEsemenyId As Integer)
+        Try
+            Dim oCommand As Data.SQLite.SQLiteCommand = moConnection.CreateCommand()
+            oCommand.CommandText = "insert into BTElkuldott" & sUzenetTipus & "Uzenetek Values(@KuldesId, @BTExplorerInditasId, @UzenetId, @BTDeviceAddress, @Idopont)"
+            oCommand.Parameters.AddWithValue("@KuldesId", GetKovetkezoId("BTElkuldott" & sUzenetTipus & "Uzenetek", sUzenetTipus & "UzenetKuldesId"))
+            oCommand.Parameters.AddWithValue("@BTExplorerInditasId", iBTExplorerInditasiEsemenyId)
+            oCommand.Parameters.AddWithValue("@UzenetId", iUzenetId)
+            oCommand.Parameters.AddWithValue("@BTDeviceAddress", sBTDeviceAddress)
+            oCommand.Parameters.AddWithValue("@Idopont", Now.ToOADate)
+            oCommand.ExecuteNonQuery()
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".SaveSikeresUzenetKuldes}" & ex.Message)
+        End Try
+    End Sub
+
+    Public Sub SaveSikeresKepesUzenetKuldes(ByVal sBTDeviceAddress As String, ByVal iKepesUzenetId As Integer, ByVal iBTExplorerInditasiEsemenyId As Integer)
+        Try
+            SaveSikeresUzenetKuldes("Kepes", sBTDeviceAddress, iKepesUzenetId, iBTExplorerInditasiEsemenyId)
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".SaveSikeresKepesUzenetKuldes}" & ex.Message)
+        End Try
+    End Sub
+
+    Public Sub SaveSikeresHangUzenetKuldes(ByVal sBTDeviceAddress As String, ByVal iHangUzenetId As Integer, ByVal iBTExplorerInditasiEsemenyId As Integer)
+        Try
+            SaveSikeresUzenetKuldes("Hang", sBTDeviceAddress, iHangUzenetId, iBTExplorerInditasiEsemenyId)
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".SaveSikeresHangUzenetKuldes}" & ex.Message)
+        End Try
+    End Sub
+
+    Public Sub SaveSikeresNevjegyUzenetKuldes(ByVal sBTDeviceAddress As String, ByVal iNevjegyUzenetId As Integer, ByVal iBTExplorerInditasiEsemenyId As Integer)
+        Try
+            SaveSikeresUzenetKuldes("Nevjegy", sBTDeviceAddress, iNevjegyUzenetId, iBTExplorerInditasiEsemenyId)
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".SaveSikeresNevjegyUzenetKuldes}" & ex.Message)
+        End Try
+    End Sub
+
+    Public Sub SaveSikeresKozonsegesFileUzenetKuldes(ByVal sBTDeviceAddress As String, ByVal iKozonsegesFileUzenetId As Integer, ByVal iBTExplorerInditasiEsemenyId As Integer)
+        Try
+            SaveSikeresUzenetKuldes("KozonsegesFile", sBTDeviceAddress, iKozonsegesFileUzenetId, iBTExplorerInditasiEsemenyId)
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".SaveSikeresKozonsegesFileUzenetKuldes}" & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Marks a sound request answered (Statusz 1), so GetKuldendoKertHangUzenet skips it.
+    ''' </summary>
+    Public Sub SaveSikeresKertHangUzenetKuldes(ByVal iHangUzenetKeresId As Integer)
+        Try
+            Dim oCommand As Data.SQLite.SQLiteCommand = moConnection.CreateCommand()
+            oCommand.CommandText = "UPDATE BTKertHangUzenetek SET Statusz = 1 WHERE HangUzenetKeresId = @HangUzenetKeresId"
+            oCommand.Parameters.AddWithValue("@HangUzenetKeresId", iHangUzenetKeresId)
+            oCommand.ExecuteNonQuery()
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".SaveSikeresKertHangUzenetKuldes}" & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Marks a partner-search result answered (BTStatusz 1) and fills the answer time, the column
+    ''' the insert leaves null, in the insert's text format.
+    ''' </summary>
+    Public Sub SaveSikeresPartnerKeresesreKuldottValasz(ByVal iPartnerKeresesiEredmenyId As Integer)
+        Try
+            Dim oCommand As Data.SQLite.SQLiteCommand = moConnection.CreateCommand()
+            oCommand.CommandText = "UPDATE BTPartnerKeresesiEredmenyek SET BTStatusz = 1, BTValaszIdopontja = @Idopont WHERE BTKeresesiEredmenyId = @KeresesiEredmenyId"
+            oCommand.Parameters.AddWithValue("@Idopont", Format(Now, "yyyy.MM.dd HH:mm:ss"))
+            oCommand.Parameters.AddWithValue("@KeresesiEredmenyId", iPartnerKeresesiEredmenyId)
+            oCommand.ExecuteNonQuery()
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".SaveSikeresPartnerKeresesreKuldottValasz}" & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Marks a received control message answered (Statusz 1).
+    ''' </summary>
+    Public Sub SaveSikeresVezerloUzenetreKuldottValasz(ByVal iFogadottVezerloUzenetId As Integer)
+        Try
+            Dim oCommand As Data.SQLite.SQLiteCommand = moConnection.CreateCommand()
+            oCommand.CommandText = "UPDATE BTFogadottVezerloUzenetek SET Statusz = 1 WHERE FogadottVezerloUzenetId = @FogadottVezerloUzenetId"
+            oCommand.Parameters.AddWithValue("@FogadottVezerloUzenetId", iFogadottVezerloUzenetId)
+            oCommand.ExecuteNonQuery()
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".SaveSikeresVezerloUzenetreKuldottValasz}" & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Stores a control message ("CMD:...") a phone sent, unanswered (Statusz 0): max+1 id, run
+    ''' id, address, text and the time as OADate.
+    ''' </summary>
+    Public Sub SaveSikeresControlMessageByBTDevice(ByVal sBTDeviceAddress As String, ByVal sSzovegesUzenet As String, ByVal iBTExplorerInditasiEsemenyId As Integer)
+        Try
+            Dim oCommand As Data.SQLite.SQLiteCommand = moConnection.CreateCommand()
+            oCommand.CommandText = "insert into BTFogadottVezerloUzenetek Values(@FogadottVezerloUzenetId, @BTExplorerInditasiEsemenyId, @BTDeviceAddress, @VezerloUzenet, @Idopont, 0)"
+            oCommand.Parameters.AddWithValue("@FogadottVezerloUzenetId", GetKovetkezoId("BTFogadottVezerloUzenetek", "FogadottVezerloUzenetId"))
+            oCommand.Parameters.AddWithValue("@BTExplorerInditasiEsemenyId", iBTExplorerInditasiEsemenyId)
+            oCommand.Parameters.AddWithValue("@BTDeviceAddress", sBTDeviceAddress)
+            oCommand.Parameters.AddWithValue("@VezerloUzenet", sSzovegesUzenet)
+            oCommand.Parameters.AddWithValue("@Idopont", Now.ToOADate)
+            oCommand.ExecuteNonQuery()
+        Catch ex As Exception
+            Throw New Exception(Me.GetType.ToString & ".SaveSikeresControlMessageByBTDevice}" & ex.Message)
         End Try
     End Sub
 

@@ -174,7 +174,7 @@ Partial Public Class clsDatabase
             oFileInfo = New FileInfo(oBTModositottHangUzenet.sHangFilePath)
             oFileStream = oFileInfo.OpenRead
             iFileLength = oFileInfo.Length
-            ReDim oFileData(iFileLength)
+            ReDim oFileData(iFileLength - 1)
             oFileStream.Read(oFileData, 0, iFileLength)
             oFileStream.Close()
             ' The stored name is the text after the last backslash. For "dir\sub\msg.wav" it
@@ -304,7 +304,7 @@ Partial Public Class clsDatabase
             oFileInfo = New FileInfo(oBTUjKepesUzenet.sImageFilePath)
             oFileStream = oFileInfo.OpenRead
             iFileLength = oFileInfo.Length
-            ReDim oFileData(iFileLength)
+            ReDim oFileData(iFileLength - 1)
             oFileStream.Read(oFileData, 0, iFileLength)
             oFileStream.Close()
             ' Only the bare file name is stored, taken after the last backslash. For
@@ -456,7 +456,7 @@ Partial Public Class clsDatabase
             oFileInfo = New FileInfo(oBTUjKozonsegesFileUzenet.sKozonsegesFilePath)
             oFileStream = oFileInfo.OpenRead
             iFileLength = oFileInfo.Length
-            ReDim oFileData(iFileLength)
+            ReDim oFileData(iFileLength - 1)
             oFileStream.Read(oFileData, 0, iFileLength)
             oFileStream.Close()
             sFileName = oBTUjKozonsegesFileUzenet.sKozonsegesFilePath.Substring(oBTUjKozonsegesFileUzenet.sKozonsegesFilePath.LastIndexOf("\") + 1)
@@ -598,7 +598,7 @@ Partial Public Class clsDatabase
             oFileInfo = New FileInfo(oBTUjHangUzenet.sHangFilePath)
             oFileStream = oFileInfo.OpenRead
             iFileLength = oFileInfo.Length
-            ReDim oFileData(iFileLength)
+            ReDim oFileData(iFileLength - 1)
             oFileStream.Read(oFileData, 0, iFileLength)
             oFileStream.Close()
             sFileName = oBTUjHangUzenet.sHangFilePath.Substring(oBTUjHangUzenet.sHangFilePath.LastIndexOf("\") + 1)
@@ -687,8 +687,7 @@ Partial Public Class clsDatabase
     ''' <summary>
     ''' Adds a voice message to BTKerhetoHangUzenetek, a different table from the sendable ones.
     ''' It has no visible id, partner or Torolt column and no built-in flag. Its validity dates
-    ''' are passed as given, with their time of day, instead of being cut to whole days and
-    ''' stored as OADate text.
+    ''' are stored as in the other inserts: whole days as OADate numbers, the end exclusive.
     ''' </summary>
     Public Sub InsertUjKerhetoHangUzenet(ByVal oBTUjKerhetoHangUzenet As clsBTHangUzenet)
 
@@ -725,47 +724,45 @@ Partial Public Class clsDatabase
             oFileInfo = New FileInfo(oBTUjKerhetoHangUzenet.sHangFilePath)
             oFileStream = oFileInfo.OpenRead
             iFileLength = oFileInfo.Length
-            ReDim oFileData(iFileLength)
+            ReDim oFileData(iFileLength - 1)
             oFileStream.Read(oFileData, 0, iFileLength)
             oFileStream.Close()
             sFileName = oBTUjKerhetoHangUzenet.sHangFilePath.Substring(oBTUjKerhetoHangUzenet.sHangFilePath.LastIndexOf("\") + 1)
 
 
-            ' These parameters are created with SqlDbType values rather than the DbType values
-            ' used elsewhere in this class. Only the values, not the types, are set from the
-            ' message.
-            oParameter = New SQLiteParameter("@HangUzenetId", SqlDbType.Int)
+            ' The values are bound as the other inserts bind theirs, with DbType parameter types.
+            oParameter = New SQLiteParameter("@HangUzenetId", DbType.Int32)
             oParameter.Value = CType(iNextHangUzenetId + 1, Integer)
             oCommand.Parameters.Add(oParameter)
 
-            oParameter = New SQLiteParameter("@HangUzenetMegjegyzes", SqlDbType.Text)
+            oParameter = New SQLiteParameter("@HangUzenetMegjegyzes", DbType.String)
             oParameter.Value = oBTUjKerhetoHangUzenet.sHangUzenetMegjegyzes
             oCommand.Parameters.Add(oParameter)
 
-            oParameter = New SQLiteParameter("@FileName", SqlDbType.Text)
+            oParameter = New SQLiteParameter("@FileName", DbType.String)
             oParameter.Value = sFileName
             oCommand.Parameters.Add(oParameter)
 
-            oParameter = New SQLiteParameter("@FileSize", SqlDbType.Int)
+            oParameter = New SQLiteParameter("@FileSize", DbType.Int32)
             oParameter.Value = iFileLength
             oCommand.Parameters.Add(oParameter)
 
-            oParameter = New SQLiteParameter("@HangFile", SqlDbType.Image)
+            oParameter = New SQLiteParameter("@HangFile", DbType.Object)
             oParameter.Value = oFileData
             oCommand.Parameters.Add(oParameter)
 
-            ' Start and end are bound as the DateTime values from the message. Unlike the
-            ' other inserts, the end is not moved to the next midnight.
-            oParameter = New SQLiteParameter("@ErvenyessegKezdete", SqlDbType.DateTime)
-            oParameter.Value = oBTUjKerhetoHangUzenet.dtErvenyessegKezdete
+            ' As in the other inserts, the start is midnight of its day and the end the midnight
+            ' after the chosen last day, both as OADate numbers.
+            oParameter = New SQLiteParameter("@ErvenyessegKezdete", DbType.Double)
+            oParameter.Value = oBTUjKerhetoHangUzenet.dtErvenyessegKezdete.Date.ToOADate
             oCommand.Parameters.Add(oParameter)
 
-            oParameter = New SQLiteParameter("@ErvenyessegVege", SqlDbType.DateTime)
-            oParameter.Value = oBTUjKerhetoHangUzenet.dtErvenyessegVege
+            oParameter = New SQLiteParameter("@ErvenyessegVege", DbType.Double)
+            oParameter.Value = oBTUjKerhetoHangUzenet.dtErvenyessegVege.Date.AddDays(1).ToOADate
             oCommand.Parameters.Add(oParameter)
 
             ' The active flag is bound directly from the Boolean.
-            oParameter = New SQLiteParameter("@Aktiv", SqlDbType.Bit)
+            oParameter = New SQLiteParameter("@Aktiv", DbType.Int32)
             oParameter.Value = oBTUjKerhetoHangUzenet.bAktiv
             oCommand.Parameters.Add(oParameter)
 

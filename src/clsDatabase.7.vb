@@ -249,6 +249,41 @@ Partial Public Class clsDatabase
                 oCommand.CommandText = "CREATE TABLE BTPartnerek (PartnerId INTEGER NOT NULL,PartnerNev TEXT NOT NULL, PartnerCim TEXT NOT NULL,PartnerTelefonszam TEXT NOT NULL,PartnerEmailCim TEXT NOT NULL,PartnerKapcsolattarto TEXT NOT NULL,PartnerKeresoSzavak TEXT)"
                 oCommand.ExecuteNonQuery()
 
+                ' Received texts, sound requests, partner-search results and control messages,
+                ' column for column as SaveSikeresSzovegesUzenetFogadas, SaveSikeresHangUzenetKeres,
+                ' SaveSikeresPartnerKereses and SaveSikeresControlMessageByBTDevice insert them;
+                ' Statusz 0 means not yet answered. The requested id is written quoted, and the
+                ' INTEGER column turns it back into a number.
+                oCommand.CommandText = "CREATE TABLE BTFogadottSzovegesUzenetek(SzovegesUzenetFogadasId INTEGER NOT NULL, BTExplorerInditasiEsemenyId INTEGER, BTDeviceAddress TEXT, BTDeviceName TEXT, SzovegesUzenet TEXT, Idopont TEXT, Statusz INTEGER)"
+                oCommand.ExecuteNonQuery()
+
+                oCommand.CommandText = "CREATE TABLE BTKertHangUzenetek(HangUzenetKeresId INTEGER NOT NULL, BTExplorerInditasiEsemenyId INTEGER, BTDeviceAddress TEXT, KertHangUzenetId INTEGER, Idopont TEXT, Statusz INTEGER)"
+                oCommand.ExecuteNonQuery()
+
+                oCommand.CommandText = "CREATE TABLE BTPartnerKeresesiEredmenyek(BTKeresesiEredmenyId INTEGER NOT NULL, BTKeresoUzenet TEXT, BTKeresesiEredmeny TEXT, BTStatusz INTEGER, BTKeresesIdopontja TEXT, BTDeviceAddress TEXT, BTValaszIdopontja TEXT, BTPartnerIdk TEXT)"
+                oCommand.ExecuteNonQuery()
+
+                oCommand.CommandText = "CREATE TABLE BTFogadottVezerloUzenetek(FogadottVezerloUzenetId INTEGER NOT NULL, BTExplorerInditasiEsemenyId INTEGER, BTDeviceAddress TEXT, VezerloUzenet TEXT, Idopont REAL, Statusz INTEGER)"
+                oCommand.ExecuteNonQuery()
+
+                ' The requestable sounds: the sendable sound table without visible id, partner and
+                ' Torolt.
+                oCommand.CommandText = "CREATE TABLE BTKerhetoHangUzenetek(HangUzenetId INTEGER NOT NULL, HangUzenetMegjegyzes TEXT NOT NULL, FileName TEXT NOT NULL, FileSize INTEGER NOT NULL, HangFile BLOB NOT NULL, ErvenyessegKezdete REAL NOT NULL, ErvenyessegVege REAL NOT NULL, Aktiv INTEGER NOT NULL)"
+                oCommand.ExecuteNonQuery()
+
+                ' Automatic reports and their queue; the dates the code reads with GetDateTime or
+                ' writes through CAST(... AS DateTime) are DATETIME columns.
+                oCommand.CommandText = "CREATE TABLE BTAutomatikusJelentesek(BTAutomatikusJelentesId INTEGER NOT NULL, BTMegnevezes TEXT, BTLeiras TEXT, BTAktiv INTEGER, BTAktivalasIdopontja DATETIME, BTErtesitesiCsatorna TEXT, BTErtesitesiCim TEXT, BTUtolsoJelentesIdopontja DATETIME, BTRendszeresseg INTEGER, BTIdozites INTEGER)"
+                oCommand.ExecuteNonQuery()
+
+                oCommand.CommandText = "CREATE TABLE BTKuldendoAutomatikusJelentesek(BTKuldendoAutomatikusJelentesId INTEGER NOT NULL, BTAutomatikusJelentesId INTEGER, BTIdozites DATETIME, BTStatusz INTEGER, BTErtesitesiCsatorna TEXT, BTErtesitesiCim TEXT, BTSms TEXT, " & _
+                "BTEmailSubject TEXT, BTEmailMessageBody TEXT, BTEmailAttachments BLOB, BTAutomatikusJelentesKuldesKeresIdopontja TEXT, BTAutomatikusJelentesKuldesTeljesitesIdopontja TEXT)"
+                oCommand.ExecuteNonQuery()
+
+                ' Picture ids by address mask, as GetDevicePictureId reads them.
+                oCommand.CommandText = "CREATE TABLE BTDeviceAddressXDeviceNamePictureFile(BTDevicePictureId INTEGER NOT NULL, BTAddress TEXT)"
+                oCommand.ExecuteNonQuery()
+
 
                 '**********************************************************************************************
                 Dim oSzoveg As clsBTSzovegesUzenet
@@ -258,17 +293,18 @@ Partial Public Class clsDatabase
                 oSzoveg.bAktiv = False
                 oSzoveg.dtErvenyessegKezdete = Now
                 oSzoveg.dtErvenyessegVege = Now
-                ' Branches on the product name from the assembly metadata; a name matching neither
-                ' case leaves the text and visible id unset.
+                ' Branches on the product name from the assembly metadata; as with the picture below,
+                ' a name matching neither case seeds no text message.
                 Select Case System.Windows.Forms.Application.ProductName
                     Case "BlueLightHouse"
                         oSzoveg.sUzenetSzovege = "www.selretix.example"
                         oSzoveg.sVisibleId = "BlueLightHouse"
+                        InsertUjSzovegesUzenet(oSzoveg, True)
                     Case "CynoLin"
                         oSzoveg.sUzenetSzovege = "Advertise directly to mobile phones! Order CynoLin Today. Visit: www.CynoLin.example"
                         oSzoveg.sVisibleId = "CynoLin"
+                        InsertUjSzovegesUzenet(oSzoveg, True)
                 End Select
-                InsertUjSzovegesUzenet(oSzoveg, True)
 
                 '**********************************************************************************************
                 Dim oKep As clsBTKepesUzenet

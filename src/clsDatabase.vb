@@ -107,9 +107,22 @@ Partial Public Class clsDatabase
   End Sub
 
 
+  ''' <summary>
+  ''' Counts the distinct phone addresses present at some time on the day of dtDatum (its time of
+  ''' day is ignored): rows of BTDeviceHistory that entered before the day's end and left on or
+  ''' after its start, or have not left yet.
+  ''' </summary>
   Public Function OsszesLatogatoSzamaAdottNapon(ByVal dtDatum As Date) As Integer
-
-
+    Try
+      Dim oCmd As SQLiteCommand = moConnection.CreateCommand
+      oCmd.CommandText = "select count(distinct BTDeviceAddress) from BTDeviceHistory where BTDeviceBelepesIdopontja < @NapVege " & _
+        "and (BTDeviceKilepesIdopontja is null or BTDeviceKilepesIdopontja >= @NapKezdete)"
+      oCmd.Parameters.AddWithValue("@NapKezdete", dtDatum.Date.ToOADate)
+      oCmd.Parameters.AddWithValue("@NapVege", dtDatum.Date.AddDays(1).ToOADate)
+      OsszesLatogatoSzamaAdottNapon = CInt(oCmd.ExecuteScalar)
+    Catch ex As Exception
+      Throw New Exception(Me.GetType.ToString & ".OsszesLatogatoSzamaAdottNapon}" & ex.Message)
+    End Try
   End Function
 
   ''' <summary>

@@ -9,6 +9,7 @@ Public Class clsThreadMasterUzenetFogadas
     Private mbRegisztraltVerzio As Boolean
     Public miBTExplorerInditasEsemenyId As Integer
     Dim moMasterDatabase As clsMasterDatabase
+    Private moObexListener As ObexListener
     Public Event ThreadMasterUzenetFogadasException(ByVal ex As System.Exception)
     Public Event SikeresSzovegesUzenetFogadas(ByVal sBTDeviceName As String, ByVal sSzovegesUzenet As String)
     Public Event SikeresKepesUzenetFogadas(ByVal sRemoteDeviceAddress As String, ByVal oFile() As Byte)
@@ -33,6 +34,8 @@ Public Class clsThreadMasterUzenetFogadas
     Public Overrides Sub Stopp()
         Try
             bStopRequest = True
+            ' Ends a GetContext that is waiting for a file, so the receive loop can see the request.
+            If Not moObexListener Is Nothing Then moObexListener.Stop()
         Catch ex As Exception
             Throw New Exception(Me.GetType.ToString & ".Stopp}" & ex.Message)
         End Try
@@ -42,16 +45,18 @@ Public Class clsThreadMasterUzenetFogadas
         Try
             Dim primaryRadio As BluetoothRadio = BluetoothRadio.PrimaryRadio
             primaryRadio.Mode = InTheHand.Net.Bluetooth.RadioMode.Connectable
-            Dim obexListener As New ObexListener(ObexTransport.Bluetooth)
+            moObexListener = New ObexListener(ObexTransport.Bluetooth)
+            Dim obexListener As ObexListener = moObexListener
             obexListener.Start()
             Do While (Not bStopRequest)
                 Do While (obexListener.IsListening)
                     Dim context As ObexListenerContext = obexListener.GetContext
+                    If context Is Nothing Then Exit Do
                     Dim request As ObexListenerRequest = context.Request
                     Dim flen As Long = request.InputStream.Length
                     Dim fn As String = request.RawUrl
                     Dim ext As String = Mid(fn, fn.LastIndexOf(".") + 2)
-                    Dim flbuf(CInt(flen)) As Byte
+                    Dim flbuf(CInt(flen) - 1) As Byte
                     request.InputStream.Read(flbuf, 0, CInt(flen))
                     Select Case Left(UCase(ext), 3)
                         Case "JPG"
