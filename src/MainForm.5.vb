@@ -63,7 +63,7 @@ Partial Public Class MainForm
             oLvi.Text = oKuldesFolyamat.BTDeviceAddress & "  [" & oKuldesFolyamat.BTDeviceName & "]"
             oLvi.SubItems.Add(oKuldesFolyamat.StartTime)
             oLvi.SubItems.Add(My.Resources.Resources._28)
-            oLvi.SubItems.Add(My.Resources.Resources._29) ''"Folyamatba van" 
+            oLvi.SubItems.Add(My.Resources.Resources._29) '' "Szöveges üzenet"
             oLvi.SubItems.Add(oKuldesFolyamat.SzovegesUzenetId)
 
             ' Red marks every row in this list as an unfinished send; all five loops set the same
@@ -84,7 +84,7 @@ Partial Public Class MainForm
             oLvi.Text = oKuldesFolyamat.BTDeviceAddress & "  [" & oKuldesFolyamat.BTDeviceName & "]"
             oLvi.SubItems.Add(oKuldesFolyamat.StartTime)
             oLvi.SubItems.Add(My.Resources.Resources._28)
-            oLvi.SubItems.Add(My.Resources.Resources._30)  '' Folyamatba van"
+            oLvi.SubItems.Add(My.Resources.Resources._30)  '' "Képes üzenet"
             oLvi.ForeColor = Color.Red
             oLvi.SubItems.Add(oKuldesFolyamat.KepesUzenetId)
 
@@ -100,7 +100,7 @@ Partial Public Class MainForm
             oLvi.Text = oKuldesFolyamat.BTDeviceAddress & "  [" & oKuldesFolyamat.BTDeviceName & "]"
             oLvi.SubItems.Add(oKuldesFolyamat.StartTime)
             oLvi.SubItems.Add(My.Resources.Resources._28)
-            oLvi.SubItems.Add(My.Resources.Resources._31)  '' "Folyamatba van"
+            oLvi.SubItems.Add(My.Resources.Resources._31)  '' "Hang üzenet"
             oLvi.ForeColor = Color.Red
             oLvi.SubItems.Add(oKuldesFolyamat.HangUzenetId)
 
@@ -116,7 +116,7 @@ Partial Public Class MainForm
             oLvi.Text = oKuldesFolyamat.BTDeviceAddress & "  [" & oKuldesFolyamat.BTDeviceName & "]"
             oLvi.SubItems.Add(oKuldesFolyamat.StartTime)
             oLvi.SubItems.Add(My.Resources.Resources._28)
-            oLvi.SubItems.Add(My.Resources.Resources._32)  '' "Folyamatba van"
+            oLvi.SubItems.Add(My.Resources.Resources._32)  '' "Névjegy"
             oLvi.ForeColor = Color.Red
             oLvi.SubItems.Add(oKuldesFolyamat.NevjegyUzenetId)
 
@@ -132,7 +132,7 @@ Partial Public Class MainForm
             oLvi.Text = oKuldesFolyamat.BTDeviceAddress & "  [" & oKuldesFolyamat.BTDeviceName & "]"
             oLvi.SubItems.Add(oKuldesFolyamat.StartTime)
             oLvi.SubItems.Add(My.Resources.Resources._28)
-            oLvi.SubItems.Add(My.Resources.Resources._33)  '' "Folyamatba van"
+            oLvi.SubItems.Add(My.Resources.Resources._33)  '' "Közönséges fájl"
             oLvi.ForeColor = Color.Red
             oLvi.SubItems.Add(oKuldesFolyamat.KozonsegesFileUzenetId)
 
@@ -524,7 +524,7 @@ Partial Public Class MainForm
     Private Sub btnHangUzenetModositasa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHangUzenetModositasa.Click
         Try
             If lstHangUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources.Resources._4, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources._13, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
