@@ -558,9 +558,9 @@ Partial Public Class clsDatabase
             oFileStream.Read(aFileData, 0, CInt(lFileSize))
             oFileStream.Close()
 
-            ' The file name is the text after the last backslash. With no backslash, LastIndexOf
+            ' The file name is the text after the last backslash or slash. With neither, LastIndexOfAny
             ' returns -1, so the whole path is kept as the name.
-            Dim sFileName As String = oBTModositottKepesUzenet.sImageFilePath.Substring(oBTModositottKepesUzenet.sImageFilePath.LastIndexOf("\") + 1)
+            Dim sFileName As String = oBTModositottKepesUzenet.sImageFilePath.Substring(oBTModositottKepesUzenet.sImageFilePath.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
 
             Dim oCommand As SQLiteCommand = moConnection.CreateCommand
 
@@ -681,9 +681,9 @@ Partial Public Class clsDatabase
             oFileStream.Read(aFileData, 0, CInt(lFileSize))
             oFileStream.Close()
 
-            ' Only the part after the last backslash is stored as FileName. A path with no
-            ' backslash is kept whole.
-            Dim sFileName As String = oBTModositottKozonsegesFileUzenet.sKozonsegesFilePath.Substring(oBTModositottKozonsegesFileUzenet.sKozonsegesFilePath.LastIndexOf("\") + 1)
+            ' Only the part after the last backslash or slash is stored as FileName. A path with neither
+            ' is kept whole.
+            Dim sFileName As String = oBTModositottKozonsegesFileUzenet.sKozonsegesFilePath.Substring(oBTModositottKozonsegesFileUzenet.sKozonsegesFilePath.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
 
             Dim oCommand As SQLiteCommand = moConnection.CreateCommand
 

@@ -177,10 +177,10 @@ Partial Public Class clsDatabase
             ReDim oFileData(iFileLength - 1)
             oFileStream.Read(oFileData, 0, iFileLength)
             oFileStream.Close()
-            ' The stored name is the text after the last backslash. For "dir\sub\msg.wav" it
-            ' is "msg.wav". A path with no backslash gives LastIndexOf -1, index 0, so the
+            ' The stored name is the text after the last backslash or slash. For "dir\sub\msg.wav" it
+            ' is "msg.wav". A path with neither gives LastIndexOfAny -1, index 0, so the
             ' whole string is kept.
-            sFileName = oBTModositottHangUzenet.sHangFilePath.Substring(oBTModositottHangUzenet.sHangFilePath.LastIndexOf("\") + 1)
+            sFileName = oBTModositottHangUzenet.sHangFilePath.Substring(oBTModositottHangUzenet.sHangFilePath.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
 
             oCommand = moConnection.CreateCommand
 
@@ -307,9 +307,9 @@ Partial Public Class clsDatabase
             ReDim oFileData(iFileLength - 1)
             oFileStream.Read(oFileData, 0, iFileLength)
             oFileStream.Close()
-            ' Only the bare file name is stored, taken after the last backslash. For
+            ' Only the bare file name is stored, taken after the last backslash or slash. For
             ' "pics\logo.png" this gives "logo.png".
-            sFileName = oBTUjKepesUzenet.sImageFilePath.Substring(oBTUjKepesUzenet.sImageFilePath.LastIndexOf("\") + 1)
+            sFileName = oBTUjKepesUzenet.sImageFilePath.Substring(oBTUjKepesUzenet.sImageFilePath.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
 
 
             oParameter = New SQLiteParameter("@KepesUzenetId", DbType.Int32)
@@ -459,7 +459,7 @@ Partial Public Class clsDatabase
             ReDim oFileData(iFileLength - 1)
             oFileStream.Read(oFileData, 0, iFileLength)
             oFileStream.Close()
-            sFileName = oBTUjKozonsegesFileUzenet.sKozonsegesFilePath.Substring(oBTUjKozonsegesFileUzenet.sKozonsegesFilePath.LastIndexOf("\") + 1)
+            sFileName = oBTUjKozonsegesFileUzenet.sKozonsegesFilePath.Substring(oBTUjKozonsegesFileUzenet.sKozonsegesFilePath.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
 
 
             oParameter = New SQLiteParameter("@KozonsegesFileUzenetId", DbType.Int32)
@@ -601,7 +601,7 @@ Partial Public Class clsDatabase
             ReDim oFileData(iFileLength - 1)
             oFileStream.Read(oFileData, 0, iFileLength)
             oFileStream.Close()
-            sFileName = oBTUjHangUzenet.sHangFilePath.Substring(oBTUjHangUzenet.sHangFilePath.LastIndexOf("\") + 1)
+            sFileName = oBTUjHangUzenet.sHangFilePath.Substring(oBTUjHangUzenet.sHangFilePath.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
 
 
             oParameter = New SQLiteParameter("@HangUzenetId", DbType.Int32)
@@ -727,7 +727,7 @@ Partial Public Class clsDatabase
             ReDim oFileData(iFileLength - 1)
             oFileStream.Read(oFileData, 0, iFileLength)
             oFileStream.Close()
-            sFileName = oBTUjKerhetoHangUzenet.sHangFilePath.Substring(oBTUjKerhetoHangUzenet.sHangFilePath.LastIndexOf("\") + 1)
+            sFileName = oBTUjKerhetoHangUzenet.sHangFilePath.Substring(oBTUjKerhetoHangUzenet.sHangFilePath.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
 
 
             ' The values are bound as the other inserts bind theirs, with DbType parameter types.

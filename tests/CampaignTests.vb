@@ -54,6 +54,9 @@ Public Class CampaignTests
                 For Each sTable As String In sTables
                     Assert.Equal(1L, oEnv.Scalar("select count(*) from " & sTable & " where BTDeviceAddress = '" & csPhone & "'"))
                 Next
+                ' The picture preview and the sound player get the stored files back.
+                Assert.Equal(oPicture, File.ReadAllBytes(oBTExplorer.RetrieveKepesUzenetImage(1)))
+                Assert.Equal(oSound, File.ReadAllBytes(oBTExplorer.RetrieveHangUzenetFile(1)))
             Finally
                 oBTExplorer.StopExplorer()
             End Try
