@@ -31,8 +31,9 @@ Partial Public Class MainForm
             sKepFilePath = moBTExplorer.RetrieveKepesUzenetImage(iKepesUzenetId)
 
             ' Image.FromFile throws if the returned path is missing or is not an image; this
-            ' handler has no Try, so such an error is not caught here.
-            pcbxKepesUzenetPreview.Image = Image.FromFile(sKepFilePath)
+            ' handler has no Try, so such an error is not caught here. GDI+ opens the file itself,
+            ' so the path's backslashes become this system's separator.
+            pcbxKepesUzenetPreview.Image = Image.FromFile(sKepFilePath.Replace("\", IO.Path.DirectorySeparatorChar))
             pcbxKepesUzenetPreview.Refresh()
 
         End If
