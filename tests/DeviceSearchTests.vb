@@ -21,6 +21,8 @@ Public Class DeviceSearchTests
                 Directory.Delete(sBela, True)
                 Assert.True(TestEnvironment.WaitFor(Function() CLng(oEnv.Scalar("select count(*) from BTDeviceHistory where BTDeviceAddress = '00AA11BB22CC' and BTDeviceKilepesIdopontja is not null")) = 1))
                 Assert.Equal(1L, oEnv.Scalar("select count(*) from BTDeviceHistory where BTDeviceKilepesIdopontja is null"))
+                ' Both phones were seen today, the one that left too.
+                Assert.Equal(2, oBTExplorer.OsszesLatogatoSzamaAdottNapon(Now))
             Finally
                 oBTExplorer.StopExplorer()
             End Try
