@@ -18,6 +18,21 @@ Partial Public Class MainForm
 #End Region
 
 #Region "Private SUB"
+    ''' <summary>
+    ''' The explorer raises its events on its worker threads, and Mono's Windows Forms is not safe
+    ''' for control changes from them. Such a call is handed to the window's thread without waiting
+    ''' (the window's thread waits for the workers when the explorer stops) and is dropped while the
+    ''' window has no handle (not yet shown or already closed). True when the caller must return.
+    ''' </summary>
+    Private Function AblakSzalaraAtadva(ByVal oHivas As MethodInvoker) As Boolean
+        If Me.IsHandleCreated AndAlso Not Me.InvokeRequired Then Return False
+        Try
+            Me.BeginInvoke(oHivas)
+        Catch ex As InvalidOperationException
+            ' The window has no handle: the call is dropped.
+        End Try
+        Return True
+    End Function
     Private Sub moBTExplorer_FogadottSzovegesUzenetFutoTextChanged(ByVal sNewText As String) Handles moBTExplorer.FogadottSzovegesUzenetFutoTextChanged
 
 
@@ -28,6 +43,7 @@ Partial Public Class MainForm
     ''' first, so the rows always mirror only the latest search.
     ''' </summary>
     Private Sub moBTExplorer_SearchBTDevicesFinished(ByVal colBTDevices As colBTDevice) Handles moBTExplorer.SearchBTDevicesFinished
+        If AblakSzalaraAtadva(Sub() moBTExplorer_SearchBTDevicesFinished(colBTDevices)) Then Return
         Try
 
             Dim objBTDevice As clsBTDevice

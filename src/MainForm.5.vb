@@ -48,6 +48,7 @@ Partial Public Class MainForm
     ''' counted.
     ''' </summary>
     Private Sub moBTExplorer_UzenetKuldesekUpdated(ByVal oFolyamatbanLevoSzovegesUzenetKuldesek As colThreadSzovegesUzenetKuldesek, ByVal oFolyamatbanLevoKepesUzenetKuldesek As colThreadKepesUzenetKuldesek, ByVal oFolyamatbanLevoHangUzenetKuldesek As colThreadHangUzenetKuldesek, ByVal oFolyamatbanLevoNevjegyUzenetKuldesek As colThreadNevjegyUzenetKuldesek, ByVal oFolyamatbanLevoKozonsegesFileUzenetKuldesek As colThreadKozonsegesFileUzenetKuldesek, ByVal oEddigiSzovegesUzenetKuldesek As colBTSzovegesUzenetek, ByVal oEddigiKepesUzenetKuldesek As colBTKepesUzenetek, ByVal oEddigiHangUzenetKuldesek As colBTHangUzenetek, ByVal oEddigiNevjegyUzenetKuldesek As colBTNevjegyUzenetek, ByVal oEddigiKozonsegesFileUzenetKuldesek As colBTKozonsegesFileUzenetek) Handles moBTExplorer.UzenetKuldesekUpdated
+        If AblakSzalaraAtadva(Sub() moBTExplorer_UzenetKuldesekUpdated(oFolyamatbanLevoSzovegesUzenetKuldesek, oFolyamatbanLevoKepesUzenetKuldesek, oFolyamatbanLevoHangUzenetKuldesek, oFolyamatbanLevoNevjegyUzenetKuldesek, oFolyamatbanLevoKozonsegesFileUzenetKuldesek, oEddigiSzovegesUzenetKuldesek, oEddigiKepesUzenetKuldesek, oEddigiHangUzenetKuldesek, oEddigiNevjegyUzenetKuldesek, oEddigiKozonsegesFileUzenetKuldesek)) Then Return
         ' The list is cleared first, so a send that finished since the last event simply does not
         ' reappear.
         lstKuldesFolyamatok.Items.Clear()
@@ -488,6 +489,7 @@ Partial Public Class MainForm
     ''' at once, before the search work continues.
     ''' </summary>
     Private Sub moBTExplorer_SearchBTDevicesStarting() Handles moBTExplorer.SearchBTDevicesStarting
+        If AblakSzalaraAtadva(AddressOf moBTExplorer_SearchBTDevicesStarting) Then Return
         lstBTDevices.Enabled = False
         lblBDDeviceSearchingProgress.Text = "Searching for devices..."
         lblBDDeviceSearchingProgress.Refresh()

@@ -29,4 +29,46 @@ Public Class DeviceSearchTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The main window joined to a running explorer as clsApplication.StartApplication joins them:
+    ''' the workers' events change its device list and counters on the window's own thread only;
+    ''' after the window is closed they are dropped quietly and StopExplorer returns.
+    ''' </summary>
+    <Fact>
+    Public Sub MainWindowListsPhonesOnItsOwnThreadAndStopsCleanly()
+        Using oEnv As New TestEnvironment
+            oEnv.AddPhone("001122334455", "Anna")
+            oEnv.AddPhone("00AA11BB22CC", "Bela")
+            Dim oBTExplorer As Evlevan.clsBTExplorer = oEnv.StartExplorer()
+            Dim oForm As New Evlevan.MainForm
+            oForm.moBTExplorer = oBTExplorer
+            Dim lstBTDevices As Windows.Forms.ListView = oForm.Controls.Find("lstBTDevices", True)(0)
+            Dim oThreads As New Collections.Concurrent.ConcurrentBag(Of Integer)
+            Dim oRecord As EventHandler = Sub() oThreads.Add(Threading.Thread.CurrentThread.ManagedThreadId)
+            AddHandler lstBTDevices.EnabledChanged, oRecord
+            AddHandler oForm.Controls.Find("lblJelenlevoEszkozokSzama", True)(0).TextChanged, oRecord
+            AddHandler oForm.Controls.Find("lblSikeresUzenetKuldesekSzama", True)(0).TextChanged, oRecord
+            Dim dtEnd As DateTime = Now.AddSeconds(60)
+            Dim oTimer As New Windows.Forms.Timer With {.Interval = 250}
+            AddHandler oTimer.Tick, Sub()
+                                        ' The unregistered copy's warning is closed; the window once it lists both phones.
+                                        For i As Integer = Windows.Forms.Application.OpenForms.Count - 1 To 0 Step -1
+                                            If Windows.Forms.Application.OpenForms(i) IsNot oForm Then Windows.Forms.Application.OpenForms(i).Close()
+                                        Next
+                                        If lstBTDevices.Items.Count = 2 OrElse Now > dtEnd Then oForm.Close()
+                                    End Sub
+            oTimer.Start()
+            oForm.ShowDialog()
+            oTimer.Stop()
+            ' The send master reports every 5 seconds: its reports after the close are dropped.
+            Threading.Thread.Sleep(6000)
+            oBTExplorer.StopExplorer()
+            Assert.Equal(New String() {"001122334455", "00AA11BB22CC"}, (From oItem As Windows.Forms.ListViewItem In lstBTDevices.Items Order By oItem.Text Select oItem.Text).ToArray())
+            Assert.NotEmpty(oThreads)
+            Assert.All(oThreads, Sub(iThread) Assert.Equal(Threading.Thread.CurrentThread.ManagedThreadId, iThread))
+            Assert.DoesNotContain(",Error,", If(File.Exists("bubu.lg"), File.ReadAllText("bubu.lg"), ""))
+            oForm.Dispose()
+        End Using
+    End Sub
+
 End Class
