@@ -105,9 +105,10 @@ Public Class HangUzenetForm
             oBTHangUzenet.dtErvenyessegVege = dttpckErvenyessegVege.Value
             oBTHangUzenet.sHangFilePath = txtHangFilePath.Text
             oBTHangUzenet.sVisibleId = txtVisibleId.Text
-            ' Choosing the placeholder entry stores partner id 0.
+            ' Choosing the placeholder entry stores partner id 0. With nothing selected (the
+            ' message's partner is no longer listed) the partner id stays as it was.
             p = cmbPartnerek.SelectedItem
-            oBTHangUzenet.iPartnerId = p.iPartnerId
+            If Not p Is Nothing Then oBTHangUzenet.iPartnerId = p.iPartnerId
 
             ' Setting DialogResult to OK tells a ShowDialog caller that oBTHangUzenet now holds
             ' the edits.

@@ -114,8 +114,10 @@ Public Class KepesUzenetForm
             oBTKepesUzenet.dtErvenyessegVege = Me.dttpckErvenyessegVege.Value
             oBTKepesUzenet.sImageFilePath = Me.txtPictureFilePath.Text
 
+            ' With nothing selected (the message's partner is no longer listed) the partner id
+            ' stays as it was.
             oBTPartner = Me.cmbPartnerek.SelectedItem
-            oBTKepesUzenet.iPartnerId = oBTPartner.iPartnerId
+            If Not oBTPartner Is Nothing Then oBTKepesUzenet.iPartnerId = oBTPartner.iPartnerId
             oBTKepesUzenet.sVisibleId = Me.txtVisibleIdentifier.Text
 
             ' OK tells the code that showed the dialog that oBTKepesUzenet now holds the edited

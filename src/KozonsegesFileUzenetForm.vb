@@ -119,9 +119,10 @@ Public Class KozonsegesFileUzenetForm
             oBTKozonsegesFileUzenet.sVisibleId = txtVisibleId.Text
 
             Dim oPartner As clsBTPartner
-            ' If the blank entry is chosen, the saved partner id is 0.
+            ' If the blank entry is chosen, the saved partner id is 0. With nothing selected (the
+            ' message's partner is no longer listed) the partner id stays as it was.
             oPartner = cmbPartnerek.SelectedItem
-            oBTKozonsegesFileUzenet.iPartnerId = oPartner.iPartnerId
+            If Not oPartner Is Nothing Then oBTKozonsegesFileUzenet.iPartnerId = oPartner.iPartnerId
 
             ' DialogResult OK tells the caller the object now holds the edited values.
             Me.DialogResult = DialogResult.OK

@@ -359,7 +359,7 @@ Partial Public Class MainForm
 
             oBeallitasok = Nothing
         Catch ex As Exception
-
+            Throw New Exception(Me.GetType.ToString & ".btnBeallitasokOK_Click}" & ex.Message)
         End Try
     End Sub
 #End Region

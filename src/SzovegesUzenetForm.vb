@@ -113,9 +113,10 @@ Public Class SzovegesUzenetForm
 
             Dim oBTPartner As clsBTPartner
             ' The combo is a DropDownList, so SelectedItem is one of the clsBTPartner objects
-            ' added in Load.
+            ' added in Load, or Nothing when the message's partner is no longer listed; then the
+            ' partner id stays as it was.
             oBTPartner = CType(cmbPartnerek.SelectedItem, clsBTPartner)
-            oBTSzovegesUzenet.iPartnerId = oBTPartner.iPartnerId
+            If Not oBTPartner Is Nothing Then oBTSzovegesUzenet.iPartnerId = oBTPartner.iPartnerId
 
             oBTSzovegesUzenet.sVisibleId = txtVisibleIdentifier.Text
             ' Setting DialogResult is what lets a ShowDialog caller tell OK from Cancel.

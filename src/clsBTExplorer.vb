@@ -312,6 +312,7 @@ Public Class clsBTExplorer
             ' After this point the wrapper methods fail with a null reference, which the wrapper
             ' reports inside its own message. A new start needs a new instance.
             moMasterBeallitasok = Nothing
+            Return True
 
         Catch ex As Exception
             Throw New Exception(Me.GetType.ToString & ".StopExplorer}" & ex.Message)

@@ -468,16 +468,16 @@ Partial Public Class clsDatabase
                         Case 5
                     End Select
 
-                    ' The activation time is put into the SQL text itself as a "yyyy.MM.dd
-                    ' HH:mm:ss" string inside CAST, while the address still goes through
-                    ' @ErtesitesiCim.
+                    ' The activation time goes in as @AktivalasIdopontja, like the address
+                    ' through @ErtesitesiCim.
                     sSQL = "Update BTAutomatikusJelentesek set " & _
-                                "BTAktivalasIdopontja = CAST('" & _
-                                    Format(dtAktiv, "yyyy.MM.dd HH:mm:ss") & _
-                                "' As DateTime) " & _
+                                "BTAktivalasIdopontja = @AktivalasIdopontja " & _
                                 ", BTErtesitesiCim = @ErtesitesiCim " & _
                                 ", BTAktiv = 1" & _
                                 " where BTAutomatikusJelentesId = " & CType(oBTModositottAutomatikusJelentes.iAutomatikusJelentesId, String)
+                    Dim oAktivalasParam As New SQLiteParameter("@AktivalasIdopontja", DbType.DateTime)
+                    oAktivalasParam.Value = dtAktiv
+                    oCommand.Parameters.Add(oAktivalasParam)
 
                 End If
             Else
@@ -495,7 +495,7 @@ Partial Public Class clsDatabase
             oCommand.Parameters.Add(oParam)
 
             ' The same command that ran the SELECT is reused here: the new text replaces it, and
-            ' the one parameter added above is bound.
+            ' the parameters added above are bound.
             oCommand.CommandText = sSQL
 
             iRows = oCommand.ExecuteNonQuery

@@ -36,6 +36,11 @@ Partial Public Class clsDatabase
 
             ' Worked example: if the highest existing id is 41, the new row gets 42.
             iNextKuldendoAutomatikusJelentesId += 1
+            ' The scheduled time goes in as a parameter on both channels.
+            oParameter = New SQLiteParameter("@Idozites", DbType.DateTime)
+            oParameter.Value = dtIdozitesIdopontja
+            oCommand.Parameters.Add(oParameter)
+
             ' The channel string is compared exactly, so "email" or "Sms" match neither case
             ' and nothing is queued.
             Select Case oBTAutomatikusJelentes.sErtesitesiCsatorna
@@ -68,15 +73,13 @@ Partial Public Class clsDatabase
                     oParameter.Value = oBTAutomatikusJelentes.sEmailMessageBody & ""
                     oCommand.Parameters.Add(oParameter)
 
-                    ' The new id, the report id and both timestamps are written into the SQL
-                    ' text itself. The channel, address, subject, body and attachment go in as
-                    ' parameters. BTSms is null for email rows. The scheduled time is cast
-                    ' from its "yyyy.MM.dd HH:mm:ss" text, while the request time is stored as
-                    ' plain text in the same format.
+                    ' The new id, the report id and the request time are written into the SQL
+                    ' text itself. The scheduled time, channel, address, subject, body and
+                    ' attachment go in as parameters. BTSms is null for email rows. The request
+                    ' time is stored as plain "yyyy.MM.dd HH:mm:ss" text.
                     sCommand = "insert into BTKuldendoAutomatikusJelentesek (BTKuldendoAutomatikusJelentesId,BTAutomatikusJelentesId,BTIdozites,BTStatusz,BTErtesitesiCsatorna,BTErtesitesiCim,BTSms,BTEmailSubject,BTEmailMessageBody,BTEmailAttachments,BTAutomatikusJelentesKuldesKeresIdopontja,BTAutomatikusJelentesKuldesTeljesitesIdopontja) " + _
                                "Values(" + iNextKuldendoAutomatikusJelentesId.ToString + "," + _
-                               oBTAutomatikusJelentes.iAutomatikusJelentesId.ToString + ",CAST('" + _
-                               Format(dtIdozitesIdopontja, "yyyy.MM.dd HH:mm:ss") + "' AS DateTime),0," + _
+                               oBTAutomatikusJelentes.iAutomatikusJelentesId.ToString + ",@Idozites,0," + _
                                "@ErtesitesiCsatorna," + _
                                "@ErtesitesiCim,null," + _
                                "@EmailSubject," + _
@@ -104,8 +107,7 @@ Partial Public Class clsDatabase
                     ' layout. Only the order of nulls and parameters differs.
                     sCommand = "insert into BTKuldendoAutomatikusJelentesek (BTKuldendoAutomatikusJelentesId,BTAutomatikusJelentesId,BTIdozites,BTStatusz,BTErtesitesiCsatorna,BTErtesitesiCim,BTSms,BTEmailSubject,BTEmailMessageBody,BTEmailAttachments,BTAutomatikusJelentesKuldesKeresIdopontja,BTAutomatikusJelentesKuldesTeljesitesIdopontja) " + _
                                "Values(" + iNextKuldendoAutomatikusJelentesId.ToString + "," + _
-                               oBTAutomatikusJelentes.iAutomatikusJelentesId.ToString + ",CAST('" + _
-                               Format(dtIdozitesIdopontja, "yyyy.MM.dd HH:mm:ss") + "' AS DateTime),0," + _
+                               oBTAutomatikusJelentes.iAutomatikusJelentesId.ToString + ",@Idozites,0," + _
                                "@ErtesitesiCsatorna," + _
                                "@ErtesitesiCim," + _
                                "@Sms,null,null,null,'" + _

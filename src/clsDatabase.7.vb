@@ -152,12 +152,11 @@ Partial Public Class clsDatabase
         ByVal sRendszerKulcs As String, _
         ByVal sRegisztraciosKulcs As String, _
         ByVal sBTRadioAzonosito As String)
+        ' Check if this is the first run.
+        Dim bFirstRun As Boolean = Not File.Exists("bubu.sis")
         Try
             Dim iRowCount As Integer
             mbRegisztraltVerzio = bRegisztraltVerzio
-
-            ' Check if this is the first run.
-            Dim bFirstRun As Boolean = Not File.Exists("bubu.sis")
 
             ' The first-run test must happen before Open, because opening an SQLite connection to
             ' a missing file creates that file, after which File.Exists would report true. The
@@ -323,6 +322,7 @@ Partial Public Class clsDatabase
                         oStream = oAssembly.GetManifestResourceStream("Evlevan.BlueLightHouse.JPG")
                         ReDim oByteArray(CInt(oStream.Length) - 1)
                         oStream.Read(oByteArray, 0, CInt(oStream.Length))
+                        oStream.Close()
 
                         ' The message object takes a file path rather than bytes, so the resource
                         ' is staged as a file in the current directory; any leftover copy from an
@@ -435,6 +435,12 @@ Partial Public Class clsDatabase
             End Select
 
         Catch ex As Exception
+            ' A first run that fails part way leaves no half-built database behind, so the next
+            ' Open builds it again.
+            If bFirstRun And Not moConnection Is Nothing Then
+                moConnection.Close()
+                File.Delete("bubu.sis")
+            End If
             Throw New Exception(Me.GetType.ToString & ".Open}" & ex.Message)
         End Try
     End Sub

@@ -53,11 +53,11 @@ Public Class clsMasterBeallitasok
     End Sub
     Private Sub SaveToFile()
         Try
+            moMutexBeallitasok.WaitOne()
             Dim oXmlSerializer As XmlSerializer = New XmlSerializer(GetType(clsBeallitasok))
             ' The file lives in the program's startup folder, and the StreamWriter overwrites any
             ' existing file.
             Dim oTextWriter As TextWriter = New StreamWriter(System.Windows.Forms.Application.StartupPath & "\Settings.xml")
-            moMutexBeallitasok.WaitOne()
             oXmlSerializer.Serialize(oTextWriter, moBeallitasok)
             oTextWriter.Close()
             oTextWriter = Nothing
@@ -70,9 +70,9 @@ Public Class clsMasterBeallitasok
     End Sub
     Private Sub LoadFromFile()
         Try
+            moMutexBeallitasok.WaitOne()
             Dim oXmlSerializer As XmlSerializer = New XmlSerializer(GetType(clsBeallitasok))
             Dim oTextReader As TextReader = New StreamReader(System.Windows.Forms.Application.StartupPath & "\Settings.xml")
-            moMutexBeallitasok.WaitOne()
             ' Deserialization builds a new object and the field is pointed at it, dropping the
             ' previous instance.
             moBeallitasok = CType(oXmlSerializer.Deserialize(oTextReader), clsBeallitasok)

@@ -110,12 +110,13 @@ Public Class clsThreadFogadottSzovegesUzenetekFutoText
     Public Event FutoSzovegVezerlesThreadFunctionException(ByVal ex As System.Exception)
 
     ''' <summary>
-    ''' Creates the empty queue that the worker and AddFogadottSzovegesUzenet share.
+    ''' Creates the empty queue that the worker and AddFogadottSzovegesUzenet share; it is
+    ''' synchronized, as the two use it from different threads.
     ''' </summary>
     Public Sub New(ByRef oBTExplorer As clsBTExplorer)
         Try
             Me.moBTExplorer = oBTExplorer
-            Me.mQFogadottSzovegesUzenetek = New Queue()
+            Me.mQFogadottSzovegesUzenetek = Queue.Synchronized(New Queue())
         Catch oEx As System.Exception
             Throw New Exception(Me.GetType.ToString() & ".New}" & oEx.Message)
         End Try

@@ -69,7 +69,7 @@ Public Class clsThreadMasterUzenetFogadas
                             Dim sSzovegesUzenet As String = ""
                             Dim iVesszoPozicio As Integer = 0
                             sSzovegesUzenet = System.Text.Encoding.UTF8.GetString(flbuf)
-                            sSzovegesUzenet = Left(sSzovegesUzenet, sSzovegesUzenet.Length - 2)
+                            sSzovegesUzenet = Left(sSzovegesUzenet, Math.Max(sSzovegesUzenet.Length - 2, 0))
                             sSzovegesUzenet = Trim(sSzovegesUzenet)
                             sSzovegesUzenet = Trim(sSzovegesUzenet)
                             If UCase(Left(sSzovegesUzenet, 3)) = "MP3" Then
@@ -94,6 +94,7 @@ Public Class clsThreadMasterUzenetFogadas
             obexListener.Stop()
         Catch ex As Exception
             moException = ex
+            If Not moObexListener Is Nothing Then moObexListener.Stop()
             RaiseEvent ThreadMasterUzenetFogadasException(New Exception(Me.GetType.ToString & ".BTUzenetFogadasVezerloThreadFunction}" & ex.Message))
         End Try
     End Sub

@@ -775,7 +775,7 @@ Public Class clsThreadMasterUzenetKuldes
                                    Not Me.mcolNevjegyUzenetKuldesek.BTDeviceUzenetkuldesFolyamatban(oBTDevice.BTDeviceId) And _
                                    Not Me.mcolKozonsegesFileUzenetKuldesek.BTDeviceUzenetkuldesFolyamatban(oBTDevice.BTDeviceId) Then
 
-                                    If Not Me.mcolKepesUzenetKuldesek.IsItem(oBTDevice.BTDeviceId & "#" & oBTHangUzenet.iUzenetId) Then
+                                    If Not Me.mcolHangUzenetKuldesek.IsItem(oBTDevice.BTDeviceId & "#" & oBTHangUzenet.iUzenetId) Then
 
                                         ' The whole audio message object is passed, so the child
                                         ' can read the request id that the prune phase checks.

@@ -33,7 +33,7 @@ Module modConst
     Public Const cSzovegesUzenetPrefix As String = "1"
     Public Const cKepesUzenetPrefix As String = "2"
     Public Const cHangUzenetPrefix As String = "3"
-    Public Const cNevjegyUzenetPrefix As String = "3"
+    Public Const cNevjegyUzenetPrefix As String = "5"
     Public Const cKozonsegesFileUzenetPrefix As String = "4"
 
 End Module

@@ -16,10 +16,12 @@ Module modMain
 
     ''' <summary>
     ''' Tests the name by really creating the file at that path, closing it and deleting it. Any
-    ''' exception along the way returns False.
+    ''' exception along the way returns False. A file that already exists has a valid name and is
+    ''' left untouched.
     ''' </summary>
     Public Function IsValidFileName(ByVal sFileName As String) As Boolean
         Try
+            If File.Exists(sFileName) Then Return True
             File.Create(sFileName).Close()
             File.Delete(sFileName)
             Return True

@@ -27,9 +27,12 @@ Public Class ReceiveTests
             Try
                 ' The name comes from the device search, so the phone is seen before it sends.
                 Assert.True(TestEnvironment.WaitFor(Function() CLng(oEnv.Scalar("select count(*) from BTDeviceHistory")) = 1))
+                ' An empty text first: receiving goes on after it.
+                oEnv.PhoneSends(csPhone, "empty.txt", New Byte() {})
+                Assert.True(TestEnvironment.WaitFor(Function() Directory.GetFiles(Path.Combine(oEnv.sPhones, csPhone, "outbox")).Length = 0))
                 SendText(oEnv, "hello")
-                Assert.True(TestEnvironment.WaitFor(Function() sTicker.Contains("hello")))
-                Assert.Equal("hello", oEnv.Scalar("select SzovegesUzenet from BTFogadottSzovegesUzenetek where BTDeviceAddress = '" & csPhone & "' and BTDeviceName = 'Anna'"))
+                Assert.True(TestEnvironment.WaitFor(Function() sTicker.Contains("hello"), 150))
+                Assert.Equal("|hello", oEnv.Scalar("select group_concat(SzovegesUzenet, '|') from BTFogadottSzovegesUzenetek where BTDeviceAddress = '" & csPhone & "' and BTDeviceName = 'Anna'"))
             Finally
                 oBTExplorer.StopExplorer()
             End Try
