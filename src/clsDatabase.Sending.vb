@@ -442,7 +442,7 @@ Partial Public Class clsDatabase
     ''' Logs an audio-message request from a device, with the next HangUzenetKeresId from max plus
     ''' one.
     ''' </summary>
-    Public Sub SaveSikeresHangUzenetKeres(ByVal sBTDeviceAddress As String, ByVal iKertHanguzenetId As Integer, _
+    Public Sub SaveSikeresHangUzenetKeres(ByVal sBTDeviceAddress As String, ByVal iKertHangUzenetId As Integer, _
                                            ByVal iBTExplorerInditasiEsemenyId As Integer)
         Try
             Dim oCommand As Data.SQLite.SQLiteCommand = moConnection.CreateCommand()
@@ -465,7 +465,7 @@ Partial Public Class clsDatabase
             sInsertCommand = "insert into BTKertHangUzenetek Values(" & _
             iActualId & "," & _
             iBTExplorerInditasiEsemenyId & ",@BTDeviceAddress,'" & _
-            iKertHanguzenetId & "','" & _
+            iKertHangUzenetId & "','" & _
             Format(Now, "yyyy.MM.dd HH:mm:ss") & "',0)"
 
             oCommand.CommandText = sInsertCommand
@@ -499,7 +499,6 @@ Partial Public Class clsDatabase
             ' ninth onward is searched. A message of eight characters or fewer leaves an empty
             ' string, so no search runs.
             Dim sActualTrim As String = Mid(sKeresoUzenet, 9)
-            sActualTrim = sActualTrim
             If Not sActualTrim = "" Then
                 ' The split is on single spaces, so runs of spaces give empty entries. For
                 ' example, " pizza  bar" splits into "", "pizza", "" and "bar", and the empty

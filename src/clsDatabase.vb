@@ -131,14 +131,14 @@ Partial Public Class clsDatabase
   ''' keeps only rows whose BTExplorerInditasId equals it, so a run numbered 0 cannot be selected on
   ''' its own.
   ''' </summary>
-  Public Function OsszesElkuldottSzovegesUzenet(Optional ByVal iBTExplorerId As Integer = 0) As colBTSzovegesUzenetek
+  Public Function OsszesElkuldottSzovegesUzenet(Optional ByVal iBTExplorerInditasId As Integer = 0) As colBTSzovegesUzenetek
     Try
       Dim colBTSzovegesUzenetek As New colBTSzovegesUzenetek
       Dim sSQL As String
-      If iBTExplorerId = 0 Then
+      If iBTExplorerInditasId = 0 Then
         sSQL = "select SzovegesUzenetKuldesId, SzovegesUzenetId, BTDeviceAddress, Idopont from BTElkuldottSzovegesUzenetek"
       Else
-        sSQL = "select SzovegesUzenetKuldesId, SzovegesUzenetId, BTDeviceAddress, Idopont from BTElkuldottSzovegesUzenetek Where BTExplorerInditasId = " & iBTExplorerId
+        sSQL = "select SzovegesUzenetKuldesId, SzovegesUzenetId, BTDeviceAddress, Idopont from BTElkuldottSzovegesUzenetek Where BTExplorerInditasId = " & iBTExplorerInditasId
       End If
 
       Dim oCmd As SQLiteCommand = moConnection.CreateCommand
@@ -170,14 +170,14 @@ Partial Public Class clsDatabase
   ''' Same pattern as OsszesElkuldottSzovegesUzenet, over the picture send log. A value of 0 means
   ''' all runs, and no ORDER BY is given, so rows come back in whatever order SQLite returns them.
   ''' </summary>
-  Public Function OsszesElkuldottKepesUzenet(Optional ByVal iBTExplorerId As Integer = 0) As colBTKepesUzenetek
+  Public Function OsszesElkuldottKepesUzenet(Optional ByVal iBTExplorerInditasId As Integer = 0) As colBTKepesUzenetek
     Try
       Dim colBTKepesUzenetek As New colBTKepesUzenetek
       Dim sSQL As String
-      If iBTExplorerId = 0 Then
+      If iBTExplorerInditasId = 0 Then
         sSQL = "select KepesUzenetKuldesId, KepesUzenetId, BTDeviceAddress, Idopont from BTElkuldottKepesUzenetek"
       Else
-        sSQL = "select KepesUzenetKuldesId, KepesUzenetId, BTDeviceAddress, Idopont from BTElkuldottKepesUzenetek Where BTExplorerInditasId = " & iBTExplorerId
+        sSQL = "select KepesUzenetKuldesId, KepesUzenetId, BTDeviceAddress, Idopont from BTElkuldottKepesUzenetek Where BTExplorerInditasId = " & iBTExplorerInditasId
       End If
 
       Dim oCmd As SQLiteCommand = moConnection.CreateCommand
@@ -205,14 +205,14 @@ Partial Public Class clsDatabase
   ''' Same pattern over the plain-file send log: the optional run id filters on BTExplorerInditasId,
   ''' and 0 returns every logged send.
   ''' </summary>
-  Public Function OsszesElkuldottKozonsegesFileUzenet(Optional ByVal iBTExplorerId As Integer = 0) As colBTKozonsegesFileUzenetek
+  Public Function OsszesElkuldottKozonsegesFileUzenet(Optional ByVal iBTExplorerInditasId As Integer = 0) As colBTKozonsegesFileUzenetek
     Try
       Dim colBTKozonsegesFileUzenetek As New colBTKozonsegesFileUzenetek
       Dim sSQL As String
-      If iBTExplorerId = 0 Then
+      If iBTExplorerInditasId = 0 Then
         sSQL = "select KozonsegesFileUzenetKuldesId, KozonsegesFileUzenetId, BTDeviceAddress, Idopont from BTElkuldottKozonsegesFileUzenetek"
       Else
-        sSQL = "select KozonsegesFileUzenetKuldesId, KozonsegesFileUzenetId, BTDeviceAddress, Idopont from BTElkuldottKozonsegesFileUzenetek Where BTExplorerInditasId = " & iBTExplorerId
+        sSQL = "select KozonsegesFileUzenetKuldesId, KozonsegesFileUzenetId, BTDeviceAddress, Idopont from BTElkuldottKozonsegesFileUzenetek Where BTExplorerInditasId = " & iBTExplorerInditasId
       End If
 
       Dim oCmd As SQLiteCommand = moConnection.CreateCommand
@@ -240,14 +240,14 @@ Partial Public Class clsDatabase
   ''' Same pattern over the sound send log, with the same timestamp rule: Idopont must be a real OLE
   ''' Automation value for GetDouble to succeed.
   ''' </summary>
-  Public Function OsszesElkuldottHangUzenet(Optional ByVal iBTExplorerId As Integer = 0) As colBTHangUzenetek
+  Public Function OsszesElkuldottHangUzenet(Optional ByVal iBTExplorerInditasId As Integer = 0) As colBTHangUzenetek
     Try
       Dim colBTHangUzenetek As New colBTHangUzenetek
       Dim sSQL As String
-      If iBTExplorerId = 0 Then
+      If iBTExplorerInditasId = 0 Then
         sSQL = "select HangUzenetKuldesId, HangUzenetId, BTDeviceAddress, Idopont from BTElkuldottHangUzenetek"
       Else
-        sSQL = "select HangUzenetKuldesId, HangUzenetId, BTDeviceAddress, Idopont from BTElkuldottHangUzenetek Where BTExplorerInditasId = " & iBTExplorerId
+        sSQL = "select HangUzenetKuldesId, HangUzenetId, BTDeviceAddress, Idopont from BTElkuldottHangUzenetek Where BTExplorerInditasId = " & iBTExplorerInditasId
       End If
 
       Dim oCmd As SQLiteCommand = moConnection.CreateCommand
@@ -275,14 +275,14 @@ Partial Public Class clsDatabase
   ''' Same pattern over the contact-card send log; each log row becomes one clsBTNevjegyUzenet
   ''' carrying only the id, address and time.
   ''' </summary>
-  Public Function OsszesElkuldottNevjegyUzenet(Optional ByVal iBTExplorerId As Integer = 0) As colBTNevjegyUzenetek
+  Public Function OsszesElkuldottNevjegyUzenet(Optional ByVal iBTExplorerInditasId As Integer = 0) As colBTNevjegyUzenetek
     Try
       Dim colBTNevjegyUzenetek As New colBTNevjegyUzenetek
       Dim sSQL As String
-      If iBTExplorerId = 0 Then
+      If iBTExplorerInditasId = 0 Then
         sSQL = "select NevjegyUzenetKuldesId, NevjegyUzenetId, BTDeviceAddress, Idopont from BTElkuldottNevjegyUzenetek"
       Else
-        sSQL = "select NevjegyUzenetKuldesId, NevjegyUzenetId, BTDeviceAddress, Idopont from BTElkuldottNevjegyUzenetek Where BTExplorerInditasId = " & iBTExplorerId
+        sSQL = "select NevjegyUzenetKuldesId, NevjegyUzenetId, BTDeviceAddress, Idopont from BTElkuldottNevjegyUzenetek Where BTExplorerInditasId = " & iBTExplorerInditasId
       End If
 
       Dim oCmd As SQLiteCommand = moConnection.CreateCommand
