@@ -96,7 +96,7 @@ Partial Public Class clsDatabase
         ' Catch, so callers such as Open and Close never see an exception from sending.
         Try
             Dim BTDataSetId As Integer
-            Dim cDataSety As String
+            Dim cDataSetXml As String
             Dim oStringReader As StringReader
             Dim oDataSet As DataSet
             Dim oDataTable As DataTable = New DataTable
@@ -116,8 +116,8 @@ Partial Public Class clsDatabase
             oDataAdapter.Fill(oDataTable)
             For Each oDataRow In oDataTable.Rows
                 BTDataSetId = CInt(oDataRow.Item("BTDataSetId"))
-                cDataSety = CStr(oDataRow.Item("BTKuldendoDataSet"))
-                oStringReader = New StringReader(cDataSety)
+                cDataSetXml = CStr(oDataRow.Item("BTKuldendoDataSet"))
+                oStringReader = New StringReader(cDataSetXml)
                 oDataSet = New DataSet
                 ' Each row's text holds a DataSet serialized with its schema; ReadSchema rebuilds
                 ' the tables and column types from that inline schema before loading the data.
@@ -153,7 +153,7 @@ Partial Public Class clsDatabase
         ByVal sRegisztraciosKulcs As String, _
         ByVal sBTRadioAzonosito As String)
         ' Check if this is the first run.
-        Dim bFirstRun As Boolean = Not File.Exists("bubu.sis")
+        Dim bFirstRun As Boolean = Not File.Exists(cDataBaseFile)
         Try
             Dim iRowCount As Integer
             mbRegisztraltVerzio = bRegisztraltVerzio
@@ -162,7 +162,7 @@ Partial Public Class clsDatabase
             ' a missing file creates that file, after which File.Exists would report true. The
             ' path is relative, so it resolves against the process's current directory.
             moConnection = New SQLiteConnection
-            moConnection.ConnectionString = "Data Source=bubu.sis"
+            moConnection.ConnectionString = "Data Source=" & cDataBaseFile
             moConnection.Open()
 
             ' Runs only when the database file did not exist. It builds the whole schema, seeds a
@@ -439,7 +439,7 @@ Partial Public Class clsDatabase
             ' Open builds it again.
             If bFirstRun And Not moConnection Is Nothing Then
                 moConnection.Close()
-                File.Delete("bubu.sis")
+                File.Delete(cDataBaseFile)
             End If
             Throw New Exception(Me.GetType.ToString & ".Open}" & ex.Message)
         End Try

@@ -16,7 +16,7 @@ Partial Public Class clsDatabase
         Dim sCommand As String
         Dim iNextKuldendoAutomatikusJelentesId As Integer
         Dim iCount As Integer
-        Dim oCount As Object
+        Dim oCurrent As Object
 
         Try
             oCommand = moConnection.CreateCommand
@@ -24,14 +24,14 @@ Partial Public Class clsDatabase
             ' later insert are separate statements on one command, with no lock between them.
             sCommand = "select max(BTKuldendoAutomatikusJelentesId) from BTKuldendoAutomatikusJelentesek"
             oCommand.CommandText = sCommand
-            oCount = oCommand.ExecuteScalar()
+            oCurrent = oCommand.ExecuteScalar()
 
             ' An empty table makes max() return DBNull rather than a number, so the id base
             ' starts at 0. The first queued report then gets id 1.
-            If TypeOf oCount Is DBNull Then
+            If TypeOf oCurrent Is DBNull Then
                 iNextKuldendoAutomatikusJelentesId = 0
             Else
-                iNextKuldendoAutomatikusJelentesId = CType(oCount, Integer)
+                iNextKuldendoAutomatikusJelentesId = CType(oCurrent, Integer)
             End If
 
             ' Worked example: if the highest existing id is 41, the new row gets 42.
@@ -263,7 +263,7 @@ Partial Public Class clsDatabase
 
         Dim oCurrent As Object
         Dim sCommand As String
-        Dim iNextKepesUzenetId As Integer
+        Dim iLastKepesUzenetId As Integer
         Dim iCount As Integer
 
         Dim oFileInfo As FileInfo
@@ -293,12 +293,12 @@ Partial Public Class clsDatabase
                 ' ordinary one gets id 1. Once rows exist, both kinds simply continue from the
                 ' maximum.
                 If bBuiltInMessage = True Then
-                    iNextKepesUzenetId = -1
+                    iLastKepesUzenetId = -1
                 Else
-                    iNextKepesUzenetId = 0
+                    iLastKepesUzenetId = 0
                 End If
             Else
-                iNextKepesUzenetId = CType(oCurrent, Integer)
+                iLastKepesUzenetId = CType(oCurrent, Integer)
             End If
 
             ' The file is read in full before the insert. An unreadable path aborts the call
@@ -317,7 +317,7 @@ Partial Public Class clsDatabase
             oParameter = New SQLiteParameter("@KepesUzenetId", DbType.Int32)
             ' The +1 is applied here rather than above. Example: max 12 gives id 13, and an
             ' empty table with bBuiltInMessage True gives id 0.
-            oParameter.Value = CType(iNextKepesUzenetId + 1, Integer)
+            oParameter.Value = iLastKepesUzenetId + 1
             oCommand.Parameters.Add(oParameter)
 
 
@@ -419,7 +419,7 @@ Partial Public Class clsDatabase
 
         Dim oCurrent As Object
         Dim sCommand As String
-        Dim iNextKozonsegesFileUzenetId As Integer
+        Dim iLastKozonsegesFileUzenetId As Integer
         Dim iCount As Integer
 
         Dim oFileInfo As FileInfo
@@ -445,14 +445,14 @@ Partial Public Class clsDatabase
             ' an ordinary message gets id 1.
             If TypeOf oCurrent Is DBNull Then
                 If bBuiltInMessage = True Then
-                    iNextKozonsegesFileUzenetId = -1
+                    iLastKozonsegesFileUzenetId = -1
                 Else
-                    iNextKozonsegesFileUzenetId = 0
+                    iLastKozonsegesFileUzenetId = 0
                 End If
             Else
                 ' Otherwise the id continues from the stored maximum whatever bBuiltInMessage
                 ' says. Example: max 5 gives id 6.
-                iNextKozonsegesFileUzenetId = CType(oCurrent, Integer)
+                iLastKozonsegesFileUzenetId = CType(oCurrent, Integer)
             End If
 
             oFileInfo = New FileInfo(oBTUjKozonsegesFileUzenet.sKozonsegesFilePath)
@@ -467,7 +467,7 @@ Partial Public Class clsDatabase
             oParameter = New SQLiteParameter("@KozonsegesFileUzenetId", DbType.Int32)
             ' The increment is applied when binding. The id is computed, not left to the
             ' database.
-            oParameter.Value = CType(iNextKozonsegesFileUzenetId + 1, Integer)
+            oParameter.Value = iLastKozonsegesFileUzenetId + 1
             oCommand.Parameters.Add(oParameter)
 
 
@@ -563,7 +563,7 @@ Partial Public Class clsDatabase
 
         Dim oCurrent As Object
         Dim sCommand As String
-        Dim iNextHangUzenetId As Integer
+        Dim iLastHangUzenetId As Integer
         Dim iCount As Integer
 
         Dim oFileInfo As FileInfo
@@ -589,12 +589,12 @@ Partial Public Class clsDatabase
             ' After that, ids continue from the maximum.
             If TypeOf oCurrent Is DBNull Then
                 If bBuiltInMessage = True Then
-                    iNextHangUzenetId = -1
+                    iLastHangUzenetId = -1
                 Else
-                    iNextHangUzenetId = 0
+                    iLastHangUzenetId = 0
                 End If
             Else
-                iNextHangUzenetId = CType(oCurrent, Integer)
+                iLastHangUzenetId = CType(oCurrent, Integer)
             End If
 
             oFileInfo = New FileInfo(oBTUjHangUzenet.sHangFilePath)
@@ -608,7 +608,7 @@ Partial Public Class clsDatabase
 
             oParameter = New SQLiteParameter("@HangUzenetId", DbType.Int32)
             ' Example: max HangUzenetId 20 gives 21.
-            oParameter.Value = CType(iNextHangUzenetId + 1, Integer)
+            oParameter.Value = iLastHangUzenetId + 1
             oCommand.Parameters.Add(oParameter)
 
             oParameter = New SQLiteParameter("@HangUzenetVisibleId", DbType.String)
@@ -698,7 +698,7 @@ Partial Public Class clsDatabase
 
         Dim oCurrent As Object
         Dim sCommand As String
-        Dim iNextHangUzenetId As Integer
+        Dim iLastHangUzenetId As Integer
         Dim iCount As Integer
 
         Dim oFileInfo As FileInfo
@@ -718,9 +718,9 @@ Partial Public Class clsDatabase
             ' An empty table always gives id 1 here, since there is no built-in case for this
             ' table.
             If TypeOf oCurrent Is DBNull Then
-                iNextHangUzenetId = 0
+                iLastHangUzenetId = 0
             Else
-                iNextHangUzenetId = CType(oCurrent, Integer)
+                iLastHangUzenetId = CType(oCurrent, Integer)
             End If
 
             oFileInfo = New FileInfo(oBTUjKerhetoHangUzenet.sHangFilePath)
@@ -734,7 +734,7 @@ Partial Public Class clsDatabase
 
             ' The values are bound as the other inserts bind theirs, with DbType parameter types.
             oParameter = New SQLiteParameter("@HangUzenetId", DbType.Int32)
-            oParameter.Value = CType(iNextHangUzenetId + 1, Integer)
+            oParameter.Value = iLastHangUzenetId + 1
             oCommand.Parameters.Add(oParameter)
 
             oParameter = New SQLiteParameter("@HangUzenetMegjegyzes", DbType.String)
