@@ -57,7 +57,7 @@ Public Class clsBTClient
         Try
             Dim colBTDevices As New colBTDevice
             Dim oPhones As BluetoothDeviceInfo()
-            Dim TBThDevice As InTheHand.Net.Sockets.BluetoothDeviceInfo
+            Dim oBTDeviceInfo As InTheHand.Net.Sockets.BluetoothDeviceInfo
             Dim sBTDeviceAddress As String
             Dim sBTDeviceName As String
             Dim bBTObexPushEnabled As Boolean
@@ -70,9 +70,9 @@ Public Class clsBTClient
                 oPhones = moBTClient.DiscoverDevices
 
                 '*************************colBTDevices feltöltése megtalált eszközök adataival (type='clsBTDevice')
-                For Each TBThDevice In oPhones
-                    sBTDeviceAddress = TBThDevice.DeviceAddress.ToString
-                    sBTDeviceName = TBThDevice.DeviceName
+                For Each oBTDeviceInfo In oPhones
+                    sBTDeviceAddress = oBTDeviceInfo.DeviceAddress.ToString
+                    sBTDeviceName = oBTDeviceInfo.DeviceName
                     ' Colons are stripped so that clsBTDevice can blank names that merely repeat
                     ' the address. For example, the name "00:11:22:33:44:55" becomes
                     ' "001122334455", which matches the address text.
@@ -80,7 +80,7 @@ Public Class clsBTClient
                     ' Every found device is marked as supporting OBEX push, without any service
                     ' query.
                     bBTObexPushEnabled = True
-                    oBTDevice = New Evlevan.clsBTDevice(TBThDevice.DeviceAddress.ToString, sBTDeviceName, bBTObexPushEnabled)
+                    oBTDevice = New Evlevan.clsBTDevice(oBTDeviceInfo.DeviceAddress.ToString, sBTDeviceName, bBTObexPushEnabled)
                     colBTDevices.Add(oBTDevice, "")
                     oBTDevice = Nothing
                 Next
@@ -94,7 +94,7 @@ Public Class clsBTClient
     Public Function SendFile(ByVal BTDeviceAddress As String, ByVal FilePath As String) As Integer
         Dim status As Integer
         Try
-            status = -1
+            status = clsThread.enuThreadStatusz.AtmenetiHiba
             Dim uri As New Uri("obex://" & BTDeviceAddress & "/" & System.IO.Path.GetFileName(FilePath))
             Dim request As New ObexWebRequest(uri)
             ' The file is read into the request body here; the transfer itself happens in

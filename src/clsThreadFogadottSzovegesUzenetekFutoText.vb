@@ -60,7 +60,7 @@ Public Class clsThreadFogadottSzovegesUzenetekFutoText
             Dim sAktivFogadottSzovegesUzenetSzovege As String
             Dim i As Integer
             ' Waits 10 seconds before the first text is shown.
-            System.Threading.Thread.Sleep(10000)
+            System.Threading.Thread.Sleep(cApplicationStartDelay)
 
             While Not (Me.bStopRequest = True)
 

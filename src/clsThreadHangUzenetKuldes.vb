@@ -112,7 +112,7 @@ Public Class clsThreadHangUzenetKuldes
 
             ' Folder name is prefix 3, the time to the second, the device address and the message
             ' id, so each send gets its own folder under StartupPath\0.
-            sDirectory = "3" & Format(Now(), "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & moHangUzenet.iUzenetId
+            sDirectory = cHangUzenetPrefix & Format(Now(), "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & moHangUzenet.iUzenetId
 
             If Not System.IO.Directory.Exists(Application.StartupPath & "\0\" & sDirectory) Then
                 IO.Directory.CreateDirectory(Application.StartupPath & "\0\" & sDirectory)

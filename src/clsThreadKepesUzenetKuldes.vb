@@ -107,7 +107,7 @@ Public Class clsThreadKepesUzenetKuldes
 
             ' Prefix 2, time to the second, address and id form a folder per send under
             ' StartupPath\0.
-            sDirectory = "2" & Format(Now(), "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & moKepesUzenet.iUzenetId
+            sDirectory = cKepesUzenetPrefix & Format(Now(), "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & moKepesUzenet.iUzenetId
 
             If Not System.IO.Directory.Exists(Application.StartupPath & "\0\" & sDirectory) Then
                 IO.Directory.CreateDirectory(Application.StartupPath & "\0\" & sDirectory)

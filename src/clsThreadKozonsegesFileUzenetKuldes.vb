@@ -108,7 +108,7 @@ Public Class clsThreadKozonsegesFileUzenetKuldes
 
             ' Prefix 4, the current time to the second, the address and the id give each send a
             ' separate folder below StartupPath\0.
-            sDirectory = "4" & Format(Now(), "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & moKozonsegesFileUzenet.iUzenetId
+            sDirectory = cKozonsegesFileUzenetPrefix & Format(Now(), "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & moKozonsegesFileUzenet.iUzenetId
 
             If Not System.IO.Directory.Exists(Application.StartupPath & "\0\" & sDirectory) Then
                 IO.Directory.CreateDirectory(Application.StartupPath & "\0\" & sDirectory)

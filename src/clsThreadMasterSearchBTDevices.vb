@@ -42,7 +42,7 @@ Public Class clsThreadMasterSearchBTDevices
             Dim colBTdevices As colBTDevice
 
             ' Waits 10 seconds before the first search.
-            System.Threading.Thread.Sleep(10000)
+            System.Threading.Thread.Sleep(cApplicationStartDelay)
 
             ' Stop is checked only between rounds, so after Stopp a running discovery and the full
             ' sleep still complete before the loop ends.

@@ -74,9 +74,9 @@ Public Class clsThreadMasterUzenetFogadas
                             sSzovegesUzenet = Trim(sSzovegesUzenet)
                             If UCase(Left(sSzovegesUzenet, 3)) = "MP3" Then
                                 'mp3 lejatszas kerelem
-                                Dim iMp3Index As String = Mid(sSzovegesUzenet, 5)
-                                If IsNumeric(iMp3Index) Then
-                                    moMasterDatabase.SaveSikeresHangUzenetKeres(sRemoteDeviceAddress, CInt(iMp3Index), miBTExplorerInditasEsemenyId)
+                                Dim sMp3Index As String = Mid(sSzovegesUzenet, 5)
+                                If IsNumeric(sMp3Index) Then
+                                    moMasterDatabase.SaveSikeresHangUzenetKeres(sRemoteDeviceAddress, CInt(sMp3Index), miBTExplorerInditasEsemenyId)
                                 End If
                             ElseIf UCase(Left(sSzovegesUzenet, 8)) = "KERESEK:" Then
                                 'partner kereses valasz uzenet

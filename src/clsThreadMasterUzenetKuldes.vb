@@ -207,7 +207,7 @@ Public Class clsThreadMasterUzenetKuldes
                                 ' stored as a rejection by the phone. Example: start at t and end
                                 ' at t+3s gives t+5s > t+3s, so it is saved. An end at t+7s is not
                                 ' saved and leaves no record.
-                                If (Me.mcolSzovegesUzenetKuldesek.Item(i).mdtSendStartTime.AddSeconds(5) > Me.mcolSzovegesUzenetKuldesek.Item(i).mdtSendEndTime) Then
+                                If (Me.mcolSzovegesUzenetKuldesek.Item(i).mdtSendStartTime.AddSeconds(cMessageVisszautasitasDelay) > Me.mcolSzovegesUzenetKuldesek.Item(i).mdtSendEndTime) Then
                                     ' Only this branch records a rejection. The
                                     ' UzenetElutasitasFigyelembeVetel setting then decides whether
                                     ' GetKuldendoSzovegesUzenet takes such rejections into
@@ -365,7 +365,7 @@ Public Class clsThreadMasterUzenetKuldes
                             Case clsThread.enuThreadStatusz.AtmenetiHiba
                                 ' The same 5-second rule as for text decides whether a transient
                                 ' failure is stored as a rejection of this file message.
-                                If (Me.mcolKozonsegesFileUzenetKuldesek.Item(i).mdtSendStartTime.AddSeconds(5) > Me.mcolKozonsegesFileUzenetKuldesek.Item(i).mdtSendEndTime) Then
+                                If (Me.mcolKozonsegesFileUzenetKuldesek.Item(i).mdtSendStartTime.AddSeconds(cMessageVisszautasitasDelay) > Me.mcolKozonsegesFileUzenetKuldesek.Item(i).mdtSendEndTime) Then
                                     Me.moMasterDatabase.SaveElutasitottKozonsegesFileUzenetKuldes(Me.mcolKozonsegesFileUzenetKuldesek.Item(i).KozonsegesFileUzenetId, _
                                                                                               Me.mcolKozonsegesFileUzenetKuldesek.Item(i).BTDeviceAddress)
                                 End If
@@ -489,7 +489,7 @@ Public Class clsThreadMasterUzenetKuldes
                             Case clsThread.enuThreadStatusz.AtmenetiHiba
                                 ' The 5-second rule again separates a quick failure, stored as a
                                 ' rejection, from a slow one, which is not stored.
-                                If (Me.mcolNevjegyUzenetKuldesek.Item(i).mdtSendStartTime.AddSeconds(5) > Me.mcolNevjegyUzenetKuldesek.Item(i).mdtSendEndTime) Then
+                                If (Me.mcolNevjegyUzenetKuldesek.Item(i).mdtSendStartTime.AddSeconds(cMessageVisszautasitasDelay) > Me.mcolNevjegyUzenetKuldesek.Item(i).mdtSendEndTime) Then
                                     Me.moMasterDatabase.SaveElutasitottNevjegyUzenetKuldes(Me.mcolNevjegyUzenetKuldesek.Item(i).NevjegyUzenetId, _
                                                                                               Me.mcolNevjegyUzenetKuldesek.Item(i).BTDeviceAddress)
                                 End If
@@ -600,7 +600,7 @@ Public Class clsThreadMasterUzenetKuldes
                                 ' A transient failure ending within 5 seconds of its start is
                                 ' saved as a rejection of this picture; later failures are not
                                 ' recorded.
-                                If (Me.mcolKepesUzenetKuldesek.Item(i).mdtSendStartTime.AddSeconds(5) > Me.mcolKepesUzenetKuldesek.Item(i).mdtSendEndTime) Then
+                                If (Me.mcolKepesUzenetKuldesek.Item(i).mdtSendStartTime.AddSeconds(cMessageVisszautasitasDelay) > Me.mcolKepesUzenetKuldesek.Item(i).mdtSendEndTime) Then
                                     Me.moMasterDatabase.SaveElutasitottKepesUzenetKuldes(Me.mcolKepesUzenetKuldesek.Item(i).KepesUzenetId, _
                                                                                               Me.mcolKepesUzenetKuldesek.Item(i).BTDeviceAddress)
                                 End If
@@ -715,7 +715,7 @@ Public Class clsThreadMasterUzenetKuldes
                             Case clsThread.enuThreadStatusz.AtmenetiHiba
                                 ' The 5-second rule again decides whether a transient failure is
                                 ' stored as a rejection of this audio message.
-                                If (Me.mcolHangUzenetKuldesek.Item(i).mdtSendStartTime.AddSeconds(5) > Me.mcolHangUzenetKuldesek.Item(i).mdtSendEndTime) Then
+                                If (Me.mcolHangUzenetKuldesek.Item(i).mdtSendStartTime.AddSeconds(cMessageVisszautasitasDelay) > Me.mcolHangUzenetKuldesek.Item(i).mdtSendEndTime) Then
                                     Me.moMasterDatabase.SaveElutasitottHangUzenetKuldes(Me.mcolHangUzenetKuldesek.Item(i).HangUzenetId, _
                                                                                               Me.mcolHangUzenetKuldesek.Item(i).BTDeviceAddress)
                                 End If
@@ -779,15 +779,15 @@ Public Class clsThreadMasterUzenetKuldes
 
                                         ' The whole audio message object is passed, so the child
                                         ' can read the request id that the prune phase checks.
-                                        Dim oHangUzenetKuldesek As clsThreadHangUzenetKuldes = New clsThreadHangUzenetKuldes(oBTDevice.BTDeviceId, oBTDevice.BTDeviceName, oBTHangUzenet, Me.moBTClient)
+                                        Dim oHangUzenetKuldes As clsThreadHangUzenetKuldes = New clsThreadHangUzenetKuldes(oBTDevice.BTDeviceId, oBTDevice.BTDeviceName, oBTHangUzenet, Me.moBTClient)
 
                                         ' Registered under "device#message" in the audio
                                         ' collection, which is the collection the busy check and
                                         ' the prune loop read.
-                                        mcolHangUzenetKuldesek.Add(oHangUzenetKuldesek, oBTDevice.BTDeviceId & "#" & oBTHangUzenet.iUzenetId)
-                                        oHangUzenetKuldesek.Start()
+                                        mcolHangUzenetKuldesek.Add(oHangUzenetKuldes, oBTDevice.BTDeviceId & "#" & oBTHangUzenet.iUzenetId)
+                                        oHangUzenetKuldes.Start()
                                         Debug.WriteLine("Üzenet küldés: " & oBTDevice.BTDeviceId & "     ÜzenetId: " & oBTHangUzenet.iUzenetId)
-                                        oHangUzenetKuldesek = Nothing
+                                        oHangUzenetKuldes = Nothing
                                     End If
                                 End If
 
@@ -941,7 +941,7 @@ Public Class clsThreadMasterUzenetKuldes
         Try
             ' Gives the device search 10 seconds before the first pass; until a search finishes,
             ' the device list is empty and no transfer starts.
-            Thread.Sleep(10000)
+            Thread.Sleep(cApplicationStartDelay)
 
             ' Checked only here, so a Stopp during a pass still lets all five passes and the
             ' Updated event finish.

@@ -152,7 +152,7 @@ Public Class clsThreadSzovegesUzenetKuldes
             Dim sSegedkonyvtar As String
             'Üzenetkülődés előkészítése: 
             'Az üzenet maga
-            sSegedkonyvtar = "1" & Format(Now, "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & CType(miSzovegesUzenetId, String)
+            sSegedkonyvtar = cSzovegesUzenetPrefix & Format(Now, "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & CType(miSzovegesUzenetId, String)
             ' The folder name built above is "1", a 14-digit local timestamp to the second, "_",
             ' the address, "_" and the message id. The leading "1" differs from the business-card
             ' sender's "3", so the two kinds of send never collide; the name only repeats for the
