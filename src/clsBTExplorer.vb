@@ -712,7 +712,7 @@ Public Class clsBTExplorer
         RaiseEvent SikeresSzovegesUzenetFogadas()
     End Sub
 
-    Private Sub moBTUzenetFogadasok_BTUzenetKuldesVezerloThreadFunctionException(ByVal ex As System.Exception) Handles moThreadMasterBTUzenetFogadas.ThreadMasterUzenetFogadasException
+    Private Sub moBTUzenetFogadasok_BTUzenetFogadasVezerloThreadFunctionException(ByVal ex As System.Exception) Handles moThreadMasterBTUzenetFogadas.ThreadMasterUzenetFogadasException
         oBTExplorerLogger.LogError(ex)
     End Sub
 
