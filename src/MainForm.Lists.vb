@@ -48,7 +48,7 @@ Partial Public Class MainForm
 
             Dim objBTDevice As clsBTDevice
             Dim ObjListItem As ListViewItem
-            Dim eCurVeiw As View
+            Dim eCurView As View
 
             Me.lstBTDevices.ArrangeIcons()
 
@@ -56,8 +56,8 @@ Partial Public Class MainForm
 
             ' The view is set to Details on every call, so whatever view the user or designer
             ' chose, rows are always shown as columns after a search.
-            eCurVeiw = View.Details
-            Me.lstBTDevices.View = eCurVeiw
+            eCurView = View.Details
+            Me.lstBTDevices.View = eCurView
 
             ' An empty collection leaves the list cleared, and the count label then reads "0 "
             ' followed by resource _26.
