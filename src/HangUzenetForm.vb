@@ -39,25 +39,25 @@ Public Class HangUzenetForm
 
             txtVisibleId.Text = Me.oBTHangUzenet.sVisibleId
 
-            Dim pc As colBTPartner
-            pc = oBTExplorer.OsszesPartner
+            Dim colPartnerek As colBTPartner
+            colPartnerek = oBTExplorer.OsszesPartner
             Dim i As Integer
             ' A partner with id 0 and an empty name is inserted first. It gives the list a
             ' no-partner entry, which also matches messages whose iPartnerId is 0.
-            Dim p As New clsBTPartner
-            p.iPartnerId = 0
-            p.sPartnerNev = ""
-            cmbPartnerek.Items.Add(p)
+            Dim oBTPartner As New clsBTPartner
+            oBTPartner.iPartnerId = 0
+            oBTPartner.sPartnerNev = ""
+            cmbPartnerek.Items.Add(oBTPartner)
 
-            For Each p In pc
-                cmbPartnerek.Items.Add(p)
+            For Each oBTPartner In colPartnerek
+                cmbPartnerek.Items.Add(oBTPartner)
             Next
 
             ' The first item whose id equals the message's partner id is selected. If none
             ' matches, nothing is selected.
             For i = 0 To cmbPartnerek.Items.Count - 1
-                p = cmbPartnerek.Items.Item(i)
-                If p.iPartnerId = Me.oBTHangUzenet.iPartnerId Then
+                oBTPartner = cmbPartnerek.Items.Item(i)
+                If oBTPartner.iPartnerId = Me.oBTHangUzenet.iPartnerId Then
                     cmbPartnerek.SelectedIndex = i
                     Exit For
                 End If
@@ -70,7 +70,7 @@ Public Class HangUzenetForm
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Dim p As clsBTPartner
+        Dim oBTPartner As clsBTPartner
         Try
             ' The checks run in order. The first one that fails shows its message and leaves the
             ' form open without touching oBTHangUzenet.
@@ -107,8 +107,8 @@ Public Class HangUzenetForm
             oBTHangUzenet.sVisibleId = txtVisibleId.Text
             ' Choosing the placeholder entry stores partner id 0. With nothing selected (the
             ' message's partner is no longer listed) the partner id stays as it was.
-            p = cmbPartnerek.SelectedItem
-            If Not p Is Nothing Then oBTHangUzenet.iPartnerId = p.iPartnerId
+            oBTPartner = cmbPartnerek.SelectedItem
+            If Not oBTPartner Is Nothing Then oBTHangUzenet.iPartnerId = oBTPartner.iPartnerId
 
             ' Setting DialogResult to OK tells a ShowDialog caller that oBTHangUzenet now holds
             ' the edits.
@@ -126,14 +126,14 @@ Public Class HangUzenetForm
     End Sub
 
     Private Sub btnHangFileTallozas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHangFileTallozas.Click
-        Dim d As New DialogResult
+        Dim res As New DialogResult
         Dim sFilename As String
 
         Try
             ' Only an OK result replaces the path. Every other result leaves the text box as it
             ' was.
-            d = Me.OpenHangFileDialog.ShowDialog
-            Select Case d
+            res = Me.OpenHangFileDialog.ShowDialog
+            Select Case res
                 Case DialogResult.Cancel
                 Case DialogResult.Ignore
                 Case DialogResult.Abort

@@ -146,8 +146,7 @@ Public Class KozonsegesFileUzenetForm
             ' current path as it was.
             Select Case OpenKozonsegesFileDialog.ShowDialog()
                 Case Windows.Forms.DialogResult.OK
-                    Dim file As String = OpenKozonsegesFileDialog.FileName
-                    txtKozonsegesFilePath.Text = file
+                    txtKozonsegesFilePath.Text = OpenKozonsegesFileDialog.FileName
 
                 Case Windows.Forms.DialogResult.Abort
 
