@@ -12,7 +12,7 @@ Public Class clsBTKepesUzenet
    ''' </summary>
    Public lFileSize As Integer
    Public oImage() As Byte
-   Public sBTDeviceAdddress As String
+   Public sBTDeviceAddress As String
    Public sBTDeviceName As String
    Public dtIdopont As DateTime
    Public dtErvenyessegKezdete As DateTime

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Mirrors the picture message holder field for field; the file bytes sit in a field named oImage
+''' Mirrors the picture message holder field for field; the file bytes sit in oKozonsegesFile
 ''' and the path in sKozonsegesFilePath.
 ''' </summary>
 Public Class clsBTKozonsegesFileUzenet
@@ -11,8 +11,8 @@ Public Class clsBTKozonsegesFileUzenet
    ''' Declared Integer, so sizes are bounded by Integer.MaxValue bytes.
    ''' </summary>
    Public lFileSize As Integer
-   Public oImage() As Byte
-   Public sBTDeviceAdddress As String
+   Public oKozonsegesFile() As Byte
+   Public sBTDeviceAddress As String
    Public sBTDeviceName As String
    Public dtIdopont As DateTime
    Public dtErvenyessegKezdete As DateTime

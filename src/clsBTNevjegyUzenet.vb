@@ -39,7 +39,7 @@ Public Class clsBTNevjegyUzenet
    Public dtErvenyessegKezdete As DateTime
    Public dtErvenyessegVege As DateTime
    Public bAktiv As Boolean
-      Public sBTDeviceAdddress As String
+      Public sBTDeviceAddress As String
    Public sBTDeviceName As String
    Public dtIdopont As DateTime
 

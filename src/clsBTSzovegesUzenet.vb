@@ -6,7 +6,7 @@ Public Class clsBTSzovegesUzenet
    Public iUzenetId As Integer
    Public sVisibleId As String
    Public sUzenetSzovege As String
-   Public sBTDeviceAdddress As String
+   Public sBTDeviceAddress As String
    Public sBTDeviceName As String
    Public dtIdopont As DateTime
    Public dtErvenyessegKezdete As DateTime

@@ -283,9 +283,9 @@ Partial Public Class clsDatabase
                 retBTKozonsegesFileUzenet.sKozonsegesFileUzenetMegjegyzes = oReader.GetString(1)
                 retBTKozonsegesFileUzenet.sFileName = oReader.GetString(2)
                 retBTKozonsegesFileUzenet.lFileSize = oReader.GetInt32(3)
-                ' The file's content bytes go into oImage. The cast requires the stored column to
+                ' The file's content bytes go into oKozonsegesFile. The cast requires the stored column to
                 ' hold a BLOB.
-                retBTKozonsegesFileUzenet.oImage = CType(oReader.GetValue(4), Byte())
+                retBTKozonsegesFileUzenet.oKozonsegesFile = CType(oReader.GetValue(4), Byte())
                 retBTKozonsegesFileUzenet.dtErvenyessegKezdete = Date.FromOADate(CDbl(oReader.GetValue(5)))
                 ' The end date gets the same one-day-earlier shift as the picture and text
                 ' loaders.

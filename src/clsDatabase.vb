@@ -150,7 +150,7 @@ Partial Public Class clsDatabase
       While oDR.Read
         oBTSzovegesUzenet = New clsBTSzovegesUzenet
         oBTSzovegesUzenet.iUzenetId = oDR.GetInt32(1)
-        oBTSzovegesUzenet.sBTDeviceAdddress = oDR.GetString(2)
+        oBTSzovegesUzenet.sBTDeviceAddress = oDR.GetString(2)
         oBTSzovegesUzenet.sBTDeviceName = oDR.GetString(2)
         ' Idopont must be stored as a real number because GetDouble is used. For example, 1.5
         ' converts to noon on the day after the OLE Automation epoch.
@@ -187,7 +187,7 @@ Partial Public Class clsDatabase
       While oDR.Read
         oBTKepesUzenet = New clsBTKepesUzenet
         oBTKepesUzenet.iUzenetId = oDR.GetInt32(1)
-        oBTKepesUzenet.sBTDeviceAdddress = oDR.GetString(2)
+        oBTKepesUzenet.sBTDeviceAddress = oDR.GetString(2)
         oBTKepesUzenet.sBTDeviceName = oDR.GetString(2)
         oBTKepesUzenet.dtIdopont = Date.FromOADate(oDR.GetDouble(3))
         colBTKepesUzenetek.Add(oBTKepesUzenet)
@@ -222,7 +222,7 @@ Partial Public Class clsDatabase
       While oDR.Read
         oBTKozonsegesFileUzenet = New clsBTKozonsegesFileUzenet
         oBTKozonsegesFileUzenet.iUzenetId = oDR.GetInt32(1)
-        oBTKozonsegesFileUzenet.sBTDeviceAdddress = oDR.GetString(2)
+        oBTKozonsegesFileUzenet.sBTDeviceAddress = oDR.GetString(2)
         oBTKozonsegesFileUzenet.sBTDeviceName = oDR.GetString(2)
         oBTKozonsegesFileUzenet.dtIdopont = Date.FromOADate(oDR.GetDouble(3))
         colBTKozonsegesFileUzenetek.Add(oBTKozonsegesFileUzenet)
@@ -257,7 +257,7 @@ Partial Public Class clsDatabase
       While oDR.Read
         oBTHangUzenet = New clsBTHangUzenet
         oBTHangUzenet.iUzenetId = oDR.GetInt32(1)
-        oBTHangUzenet.sBTDeviceAdddress = oDR.GetString(2)
+        oBTHangUzenet.sBTDeviceAddress = oDR.GetString(2)
         oBTHangUzenet.sBTDeviceName = oDR.GetString(2)
         oBTHangUzenet.dtIdopont = Date.FromOADate(oDR.GetDouble(3))
         colBTHangUzenetek.Add(oBTHangUzenet)
@@ -292,7 +292,7 @@ Partial Public Class clsDatabase
       While oDR.Read
         oBTNevjegyUzenet = New clsBTNevjegyUzenet
         oBTNevjegyUzenet.iUzenetId = oDR.GetInt32(1)
-        oBTNevjegyUzenet.sBTDeviceAdddress = oDR.GetString(2)
+        oBTNevjegyUzenet.sBTDeviceAddress = oDR.GetString(2)
         oBTNevjegyUzenet.sBTDeviceName = oDR.GetString(2)
         oBTNevjegyUzenet.dtIdopont = Date.FromOADate(oDR.GetDouble(3))
         colBTNevjegyUzenetek.Add(oBTNevjegyUzenet)

@@ -2,7 +2,7 @@ Imports System.Threading
 Imports System.IO
 ''' <summary>
 ''' Sends one clsBTKozonsegesFileUzenet to a single device in the background: the message bytes from
-''' oImage are written to a temporary file, moBTClient.SendFile transmits that path, and the
+''' oKozonsegesFile are written to a temporary file, moBTClient.SendFile transmits that path, and the
 ''' temporary file and folder are deleted afterwards; the result surfaces through Statusz,
 ''' moException and mbKozonsegesFileUzenetKuldesFinished.
 ''' </summary>
@@ -118,7 +118,7 @@ Public Class clsThreadKozonsegesFileUzenetKuldes
             ' this full path.
             sFileNameWithPath = Application.StartupPath & "\0\" & sDirectory & "\" & moKozonsegesFileUzenet.sVisibleId & sFileExtension
 
-            File.WriteAllBytes(sFileNameWithPath, moKozonsegesFileUzenet.oImage)
+            File.WriteAllBytes(sFileNameWithPath, moKozonsegesFileUzenet.oKozonsegesFile)
             mdtSendStartTime = Now()
             Me.Statusz = moBTClient.SendFile(Me.msBTDeviceAddress, sFileNameWithPath)
             mdtSendEndTime = Now()
