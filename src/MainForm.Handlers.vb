@@ -695,7 +695,7 @@ Partial Public Class MainForm
             moBTExplorer.SetBeallitasok(oBeallitasok)
             BeallitasokTabFrissitese()
         Catch ex As Exception
-            Throw New Exception(Me.GetType.ToString & ".btnSaveRegisztracio_Click}" & ex.Message)
+            Throw New Exception(Me.GetType.ToString & ".btnSaveEmailErtesitesekBeallitasa_Click}" & ex.Message)
         End Try
     End Sub
 

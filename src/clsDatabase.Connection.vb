@@ -87,7 +87,7 @@ Partial Public Class clsDatabase
 
             oCommand = Nothing
         Catch ex As Exception
-            Throw New Exception(Me.GetType.ToString & ".Save_BTExplorerStop}" & ex.Message)
+            Throw New Exception(Me.GetType.ToString & ".SaveBTExplorerLeallitas}" & ex.Message)
         End Try
     End Sub
     'This method sends data sets to the database server through a web service.

@@ -338,7 +338,7 @@ Partial Public Class clsDatabase
             oCommand = Nothing
 
         Catch oException As Exception
-            Throw New Exception(Me.GetType.ToString & ".UpdateKepesUzenet}" & oException.Message)
+            Throw New Exception(Me.GetType.ToString & ".UpdateSzovegesUzenet}" & oException.Message)
 
         End Try
 

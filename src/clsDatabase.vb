@@ -102,7 +102,7 @@ Partial Public Class clsDatabase
       oCmd.ExecuteNonQuery()
       oCmd = Nothing
     Catch ex As Exception
-      Throw New Exception(Me.GetType.ToString & ".TorlesSzovegesUzenet}" & ex.Message)
+      Throw New Exception(Me.GetType.ToString & ".TorlesKozonsegesFileUzenet}" & ex.Message)
     End Try
   End Sub
 
@@ -303,7 +303,7 @@ Partial Public Class clsDatabase
       oBTNevjegyUzenet = Nothing
       colBTNevjegyUzenetek = Nothing
     Catch ex As Exception
-      Throw New Exception(Me.GetType.ToString & ".OsszesNevjegyHangUzenet}" & ex.Message)
+      Throw New Exception(Me.GetType.ToString & ".OsszesElkuldottNevjegyUzenet}" & ex.Message)
     End Try
   End Function
 

@@ -1091,7 +1091,7 @@ Public Class clsMasterDatabase
             moMutexDataBase.WaitOne()
             Return moDataBase.GetKuldendoSzovegesUzenet(sBTDeviceAddress, bUzenetElutasitasokFigyelembeVetele)
         Catch oExc As Exception
-            Throw New Exception(Me.GetType.ToString & ".GetKuldhetoSzovegesUzenetek}" & oExc.Message)
+            Throw New Exception(Me.GetType.ToString & ".GetKuldendoSzovegesUzenet}" & oExc.Message)
         Finally
             moMutexDataBase.ReleaseMutex()
         End Try
@@ -1206,7 +1206,7 @@ Public Class clsMasterDatabase
             moMutexDataBase.WaitOne()
             moDataBase.SaveBTExplorerLeallitas(iBTExplorerInditasiEsemenyId)
         Catch oExc As Exception
-            Throw New Exception(Me.GetType.ToString & ".SaveBTExplorerInditas}" & oExc.Message)
+            Throw New Exception(Me.GetType.ToString & ".SaveBTExplorerLeallitas}" & oExc.Message)
         Finally
             moMutexDataBase.ReleaseMutex()
         End Try
