@@ -75,12 +75,12 @@ Public Class HangUzenetForm
             ' The checks run in order. The first one that fails shows its message and leaves the
             ' form open without touching oBTHangUzenet.
             If txtMegjegyzes.Text = "" Then
-                MessageBox.Show(My.Resources.Resources._3, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.HangUzenetMegjegyzesHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
             If txtHangFilePath.Text = "" Then
-                MessageBox.Show(My.Resources.Resources._4, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.HangFileHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
@@ -88,12 +88,12 @@ Public Class HangUzenetForm
             ' surrounding spaces. It must then pass IsValidFileName.
             txtVisibleId.Text = Trim(txtVisibleId.Text)
             If Trim(Me.txtVisibleId.Text) = "" Then
-                MessageBox.Show(My.Resources.Resources._5, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.HangUzenetVisibleIdHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
             If IsValidFileName(Me.txtVisibleId.Text) = False Then
-                MessageBox.Show(My.Resources.Resources._6, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.HangUzenetVisibleIdNemFileNev, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 

@@ -85,23 +85,23 @@ Public Class KepesUzenetForm
         Try
             'kontroll, hogy lett-e kép választva a txt kiürítésével
             If Me.txtMegjegyzes.Text = "" Then
-                MessageBox.Show(My.Resources._7, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                MessageBox.Show(My.Resources.KepesUzenetMegjegyzesHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 Return
             End If
 
             If Me.txtPictureFilePath.Text = "" Then
-                MessageBox.Show(My.Resources._8, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                MessageBox.Show(My.Resources.KepFileHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 Return
             End If
             Me.txtVisibleIdentifier.Text = Trim(Me.txtVisibleIdentifier.Text)
             If Trim(Me.txtVisibleIdentifier.Text) = "" Then
-                MessageBox.Show(My.Resources._9, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                MessageBox.Show(My.Resources.VisibleIdHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 Return
             End If
 
             ' The visible identifier must also pass IsValidFileName before anything is saved.
             If Not IsValidFileName(Me.txtVisibleIdentifier.Text) Then
-                MessageBox.Show(My.Resources._10, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                MessageBox.Show(My.Resources.VisibleIdNemFileNev, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 Return
             End If
 

@@ -87,12 +87,12 @@ Public Class KozonsegesFileUzenetForm
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
             If txtMegjegyzes.Text = "" Then
-                MessageBox.Show(My.Resources._11, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.KozonsegesFileUzenetMegjegyzesHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
             If txtKozonsegesFilePath.Text = "" Then
-                MessageBox.Show(My.Resources._12, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.KozonsegesFileHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
@@ -100,11 +100,11 @@ Public Class KozonsegesFileUzenetForm
             ' spaces. For example, "  abc " is saved as "abc".
             txtVisibleId.Text = Trim(txtVisibleId.Text)
             If Trim(txtVisibleId.Text) = "" Then
-                MessageBox.Show(My.Resources._9, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.VisibleIdHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             If IsValidFileName(txtVisibleId.Text) = False Then
-                MessageBox.Show(My.Resources._10, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.VisibleIdNemFileNev, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 

@@ -16,18 +16,18 @@ Partial Public Class MainForm
         Dim oNevjegyUzenetForm As NevjegyUzenetForm
         Try
             If Me.lstNevjegyUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources._18, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.NincsKivalasztottNevjegyUzenet, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             nId = Me.lstNevjegyUzenetek.SelectedItems(0).Text()
             oBTNevjegyUzenet = moBTExplorer.GetNevjegyUzenet(nId)
             ' If the explorer returns Nothing for this id, the user is told and no dialog opens.
             If oBTNevjegyUzenet Is Nothing Then
-                MessageBox.Show(My.Resources._19, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.KivalasztottNevjegyUzenetNemTalalhato, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             oNevjegyUzenetForm = New NevjegyUzenetForm()
-            oNevjegyUzenetForm.Text = My.Resources._44
+            oNevjegyUzenetForm.Text = My.Resources.NevjegyUzenetModositasa
             ' The dialog edits the fetched object itself and is given the shared explorer. The
             ' object is written back through UpdateNevjegyUzenet only when the dialog returns OK.
             oNevjegyUzenetForm.oBTNevjegyUzenet = oBTNevjegyUzenet
@@ -60,7 +60,7 @@ Partial Public Class MainForm
             oBeallitasok.UzenetElutasitasFigyelembeVetel = Me.chkUzenetElutasitasFigyelembeVetel.Checked
             Me.moBTExplorer.SetBeallitasok(oBeallitasok)
             Me.BeallitasokTabFrissitese()
-            MessageBox.Show(My.Resources._20, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(My.Resources.UzenetKuldesiBeallitasokMentve, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch excException As Exception
             Throw New Exception(Me.GetType.ToString & ".btnSaveMessageSendingSettings_Click}" & excException.Message)
         End Try
@@ -73,7 +73,7 @@ Partial Public Class MainForm
         Try
             Dim oKozonsegesFileUzenetForm As KozonsegesFileUzenetForm
             oKozonsegesFileUzenetForm = New KozonsegesFileUzenetForm()
-            oKozonsegesFileUzenetForm.Text = My.Resources._45
+            oKozonsegesFileUzenetForm.Text = My.Resources.UjKozonsegesFileUzenet
             oKozonsegesFileUzenetForm.oBTKozonsegesFileUzenet = New clsBTKozonsegesFileUzenet()
             oKozonsegesFileUzenetForm.oBTExplorer = Me.moBTExplorer
             If oKozonsegesFileUzenetForm.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -97,18 +97,18 @@ Partial Public Class MainForm
         Dim oBTKozonsegesFileUzenet As clsBTKozonsegesFileUzenet
         Try
             If Me.lstKozonsegesFileUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources._13, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.NincsKivalasztottUzenet, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             nId = Me.lstKozonsegesFileUzenetek.SelectedItems(0).Text()
             ' A Nothing result stops the handler before any dialog is created.
             oBTKozonsegesFileUzenet = moBTExplorer.GetKozonsegesFileUzenet(nId)
             If oBTKozonsegesFileUzenet Is Nothing Then
-                MessageBox.Show(My.Resources._14, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.KivalasztottUzenetNemTalalhato, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             oKozonsegesFileUzenetForm = New KozonsegesFileUzenetForm()
-            oKozonsegesFileUzenetForm.Text = My.Resources._46
+            oKozonsegesFileUzenetForm.Text = My.Resources.KozonsegesFileUzenetModositasa
             oKozonsegesFileUzenetForm.oBTKozonsegesFileUzenet = oBTKozonsegesFileUzenet
             oKozonsegesFileUzenetForm.oBTExplorer = Me.moBTExplorer
             If oKozonsegesFileUzenetForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -128,7 +128,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub btnRestartCampaign_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRestartCampaign.Click
         Try
-            If MessageBox.Show(My.Resources._21, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show(My.Resources.KampanyUjrainditasMegerosites, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 moBTExplorer.KampanyUjrainditas()
             End If
         Catch excException As Exception
@@ -160,11 +160,11 @@ Partial Public Class MainForm
         Dim nId As Integer
         Try
             If Me.lstSzovegesUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources._13, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.NincsKivalasztottUzenet, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             nId = Me.lstSzovegesUzenetek.SelectedItems(0).Text()
-            If MessageBox.Show(My.Resources._22, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show(My.Resources.UzenetTorlesMegerosites, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 moBTExplorer.TorlesSzovegesUzenet(nId)
                 Me.KuldhetoSzovegesUzenetekListaFrissitese()
             End If
@@ -181,11 +181,11 @@ Partial Public Class MainForm
         Dim nId As Integer
         Try
             If Me.lstKepesUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources._13, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.NincsKivalasztottUzenet, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             nId = Me.lstKepesUzenetek.SelectedItems(0).Text()
-            If MessageBox.Show(My.Resources._22, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show(My.Resources.UzenetTorlesMegerosites, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 moBTExplorer.TorlesKepesUzenet(nId)
                 Me.KuldhetoKepesUzenetekListaFrissitese()
             End If
@@ -202,11 +202,11 @@ Partial Public Class MainForm
         Dim nId As Integer
         Try
             If Me.lstHangUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources._13, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.NincsKivalasztottUzenet, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             nId = Me.lstHangUzenetek.SelectedItems(0).Text()
-            If MessageBox.Show(My.Resources._22, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show(My.Resources.UzenetTorlesMegerosites, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 moBTExplorer.TorlesHangUzenet(nId)
                 Me.KuldhetoHangUzenetekListaFrissitese()
             End If
@@ -222,11 +222,11 @@ Partial Public Class MainForm
         Dim nId As Integer
         Try
             If Me.lstNevjegyUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources._13, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.NincsKivalasztottUzenet, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             nId = Me.lstNevjegyUzenetek.SelectedItems(0).Text()
-            If MessageBox.Show(My.Resources._22, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show(My.Resources.UzenetTorlesMegerosites, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 moBTExplorer.TorlesNevjegyUzenet(nId)
                 Me.KuldhetoNevjegyekListaFrissitese()
             End If
@@ -242,11 +242,11 @@ Partial Public Class MainForm
         Dim nId As Integer
         Try
             If Me.lstKozonsegesFileUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources._13, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.NincsKivalasztottUzenet, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             nId = Me.lstKozonsegesFileUzenetek.SelectedItems(0).Text()
-            If MessageBox.Show(My.Resources._22, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show(My.Resources.UzenetTorlesMegerosites, GetMessageBoxCaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 moBTExplorer.TorlesKozonsegesFileUzenet(nId)
                 Me.KuldhetoKozonsegesFileUzenetekListaFrissitese()
             End If

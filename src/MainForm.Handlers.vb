@@ -64,8 +64,8 @@ Partial Public Class MainForm
             ' and name Phone give "00:11:22:33:44:55  [Phone]".
             oLvi.Text = oKuldesFolyamat.BTDeviceAddress & "  [" & oKuldesFolyamat.BTDeviceName & "]"
             oLvi.SubItems.Add(oKuldesFolyamat.StartTime)
-            oLvi.SubItems.Add(My.Resources.Resources._28)
-            oLvi.SubItems.Add(My.Resources.Resources._29) '' "Szöveges üzenet"
+            oLvi.SubItems.Add(My.Resources.Resources.Folyamatban)
+            oLvi.SubItems.Add(My.Resources.Resources.SzovegesUzenetTipus) '' "Szöveges üzenet"
             oLvi.SubItems.Add(oKuldesFolyamat.SzovegesUzenetId)
 
             ' Red marks every row in this list as an unfinished send; all five loops set the same
@@ -85,8 +85,8 @@ Partial Public Class MainForm
 
             oLvi.Text = oKuldesFolyamat.BTDeviceAddress & "  [" & oKuldesFolyamat.BTDeviceName & "]"
             oLvi.SubItems.Add(oKuldesFolyamat.StartTime)
-            oLvi.SubItems.Add(My.Resources.Resources._28)
-            oLvi.SubItems.Add(My.Resources.Resources._30)  '' "Képes üzenet"
+            oLvi.SubItems.Add(My.Resources.Resources.Folyamatban)
+            oLvi.SubItems.Add(My.Resources.Resources.KepesUzenetTipus)  '' "Képes üzenet"
             oLvi.ForeColor = Color.Red
             oLvi.SubItems.Add(oKuldesFolyamat.KepesUzenetId)
 
@@ -101,8 +101,8 @@ Partial Public Class MainForm
 
             oLvi.Text = oKuldesFolyamat.BTDeviceAddress & "  [" & oKuldesFolyamat.BTDeviceName & "]"
             oLvi.SubItems.Add(oKuldesFolyamat.StartTime)
-            oLvi.SubItems.Add(My.Resources.Resources._28)
-            oLvi.SubItems.Add(My.Resources.Resources._31)  '' "Hang üzenet"
+            oLvi.SubItems.Add(My.Resources.Resources.Folyamatban)
+            oLvi.SubItems.Add(My.Resources.Resources.HangUzenetTipus)  '' "Hang üzenet"
             oLvi.ForeColor = Color.Red
             oLvi.SubItems.Add(oKuldesFolyamat.HangUzenetId)
 
@@ -117,8 +117,8 @@ Partial Public Class MainForm
 
             oLvi.Text = oKuldesFolyamat.BTDeviceAddress & "  [" & oKuldesFolyamat.BTDeviceName & "]"
             oLvi.SubItems.Add(oKuldesFolyamat.StartTime)
-            oLvi.SubItems.Add(My.Resources.Resources._28)
-            oLvi.SubItems.Add(My.Resources.Resources._32)  '' "Névjegy"
+            oLvi.SubItems.Add(My.Resources.Resources.Folyamatban)
+            oLvi.SubItems.Add(My.Resources.Resources.NevjegyUzenetTipus)  '' "Névjegy"
             oLvi.ForeColor = Color.Red
             oLvi.SubItems.Add(oKuldesFolyamat.NevjegyUzenetId)
 
@@ -133,8 +133,8 @@ Partial Public Class MainForm
 
             oLvi.Text = oKuldesFolyamat.BTDeviceAddress & "  [" & oKuldesFolyamat.BTDeviceName & "]"
             oLvi.SubItems.Add(oKuldesFolyamat.StartTime)
-            oLvi.SubItems.Add(My.Resources.Resources._28)
-            oLvi.SubItems.Add(My.Resources.Resources._33)  '' "Közönséges fájl"
+            oLvi.SubItems.Add(My.Resources.Resources.Folyamatban)
+            oLvi.SubItems.Add(My.Resources.Resources.KozonsegesFileUzenetTipus)  '' "Közönséges fájl"
             oLvi.ForeColor = Color.Red
             oLvi.SubItems.Add(oKuldesFolyamat.KozonsegesFileUzenetId)
 
@@ -149,9 +149,9 @@ Partial Public Class MainForm
         Dim _numberOfEddigiNevjegyUzenetKuldesek As Int32 = oEddigiNevjegyUzenetKuldesek.Count
         Dim _numberOfEddigiKozonsegesFileUzenetKuldesek As Int32 = oEddigiKozonsegesFileUzenetKuldesek.Count
         ' The success label adds up the five completed counts, e.g. 3 text, 2 picture, 0 audio, 1
-        ' contact card and 0 file sends show "6 " followed by resource _34.
+        ' contact card and 0 file sends show "6 " followed by resource DarabSikeresUzenetKuldes.
         lblSikeresUzenetKuldesekSzama.Text = (_numberOfEddigiSzovegesUzenetKuldesek + _numberOfEddigiKepesUzenetKuldesek + _
-                            _numberOfEddigiHangUzenetKuldesek + _numberOfEddigiNevjegyUzenetKuldesek + _numberOfEddigiKozonsegesFileUzenetKuldesek) & " " & My.Resources.Resources._34 ' darab sikeres üzenetküldés'
+                            _numberOfEddigiHangUzenetKuldesek + _numberOfEddigiNevjegyUzenetKuldesek + _numberOfEddigiKozonsegesFileUzenetKuldesek) & " " & My.Resources.Resources.DarabSikeresUzenetKuldes ' darab sikeres üzenetküldés'
 
         ' The in-progress total is computed the same way from the five active collections, so it
         ' always equals the number of rows just added to lstKuldesFolyamatok.
@@ -159,7 +159,7 @@ Partial Public Class MainForm
                                                     oFolyamatbanLevoKepesUzenetKuldesek.Count + _
                                                     oFolyamatbanLevoHangUzenetKuldesek.Count + _
                                                     oFolyamatbanLevoNevjegyUzenetKuldesek.Count + _
-                                                    oFolyamatbanLevoKozonsegesFileUzenetKuldesek.Count) & " " & My.Resources.Resources._35 ' darab üzenet küldés alatt'
+                                                    oFolyamatbanLevoKozonsegesFileUzenetKuldesek.Count) & " " & My.Resources.Resources.DarabUzenetKuldesAlatt ' darab üzenet küldés alatt'
 
         ' Refresh repaints these controls at once instead of at the next idle paint, so the new
         ' counts appear even while other work keeps the message loop busy.
@@ -178,7 +178,7 @@ Partial Public Class MainForm
         ' stored only when the dialog returns OK.
         Try
             Dim oSzovegesUzenetForm As New SzovegesUzenetForm
-            oSzovegesUzenetForm.Text = My.Resources.Resources._36 ' "Új szöveges üzenet "
+            oSzovegesUzenetForm.Text = My.Resources.Resources.UjSzovegesUzenet ' "Új szöveges üzenet "
             oSzovegesUzenetForm.oBTSzovegesUzenet = New clsBTSzovegesUzenet
             oSzovegesUzenetForm.oBTExplorer = moBTExplorer
             ' On Cancel nothing is inserted; the half-filled object is dropped with the dialog.
@@ -204,7 +204,7 @@ Partial Public Class MainForm
             ' Editing needs a selected row; with none, the user gets an information box and
             ' nothing else happens.
             If lstSzovegesUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources.Resources._13, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.NincsKivalasztottUzenet, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
@@ -217,12 +217,12 @@ Partial Public Class MainForm
             ' row; Nothing means it no longer exists, and editing stops with a message.
             oBTSzovegesUzenet = moBTExplorer.GetSzovegesUzenet(_selectedSzovegesUzenetId)
             If oBTSzovegesUzenet Is Nothing Then
-                MessageBox.Show(My.Resources.Resources._14, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.KivalasztottUzenetNemTalalhato, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
             Dim oSzovegesUzenetForm As New SzovegesUzenetForm
-            oSzovegesUzenetForm.Text = My.Resources.Resources._37 ' "Szöveges üzenet módosítása"
+            oSzovegesUzenetForm.Text = My.Resources.Resources.SzovegesUzenetModositasa ' "Szöveges üzenet módosítása"
             ' The dialog edits this loaded object itself, and the same object is then passed to
             ' UpdateSzovegesUzenet, but only if the dialog returns OK.
             oSzovegesUzenetForm.oBTSzovegesUzenet = oBTSzovegesUzenet
@@ -250,7 +250,7 @@ Partial Public Class MainForm
     Private Sub btnUjKepesUzenet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUjKepesUzenet.Click
         Try
             Dim oKepesUzenetForm As New KepesUzenetForm
-            oKepesUzenetForm.Text = My.Resources.Resources._38 ' 'Új képes üzenet"
+            oKepesUzenetForm.Text = My.Resources.Resources.UjKepesUzenet ' 'Új képes üzenet"
             oKepesUzenetForm.oBTKepesUzenet = New clsBTKepesUzenet
             oKepesUzenetForm.oBTExplorer = moBTExplorer
 
@@ -274,7 +274,7 @@ Partial Public Class MainForm
     Private Sub btnKepesUzenetModositasa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKepesUzenetModositasa.Click
         Try
             If lstKepesUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources.Resources._13, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.NincsKivalasztottUzenet, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
@@ -285,12 +285,12 @@ Partial Public Class MainForm
 
             oBTKepesUzenet = moBTExplorer.GetKepesUzenet(_selectedKepesUzenetId)
             If oBTKepesUzenet Is Nothing Then
-                MessageBox.Show(My.Resources.Resources._14, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.KivalasztottUzenetNemTalalhato, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
             Dim oBTKepesUzenetForm As New KepesUzenetForm
-            oBTKepesUzenetForm.Text = My.Resources.Resources._39 ' "Képes üzenet módosítása"
+            oBTKepesUzenetForm.Text = My.Resources.Resources.KepesUzenetModositasa ' "Képes üzenet módosítása"
             oBTKepesUzenetForm.oBTKepesUzenet = oBTKepesUzenet
             oBTKepesUzenetForm.oBTExplorer = moBTExplorer
             If (oBTKepesUzenetForm.ShowDialog() = Windows.Forms.DialogResult.OK) Then
@@ -380,7 +380,7 @@ Partial Public Class MainForm
     Private Sub btnUjKerhetoHangUzenet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUjKerhetoHangUzenet.Click
         Try
             Dim oHangUzenetForm As New HangUzenetForm
-            oHangUzenetForm.Text = My.Resources.Resources._40 ' "Új hang fájl rögzítése kérhető hang üzenetek közé"
+            oHangUzenetForm.Text = My.Resources.Resources.UjKerhetoHangUzenet ' "Új hang fájl rögzítése kérhető hang üzenetek közé"
             oHangUzenetForm.oBTHangUzenet = New clsBTHangUzenet
             If (oHangUzenetForm.ShowDialog() = Windows.Forms.DialogResult.OK) Then
                 moBTExplorer.InsertUjKerhetoHangUzenet(oHangUzenetForm.oBTHangUzenet)
@@ -405,7 +405,7 @@ Partial Public Class MainForm
     Private Sub btnUjKuldendoHangUzenet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUjKuldendoHangUzenet.Click
         Try
             Dim oHangUzenetForm As New HangUzenetForm
-            oHangUzenetForm.Text = My.Resources.Resources._40 ' "Új hang fájl rögzítése kérhető hang üzenetek közé"
+            oHangUzenetForm.Text = My.Resources.Resources.UjKerhetoHangUzenet ' "Új hang fájl rögzítése kérhető hang üzenetek közé"
             oHangUzenetForm.oBTHangUzenet = New clsBTHangUzenet
             oHangUzenetForm.oBTExplorer = moBTExplorer
             If (oHangUzenetForm.ShowDialog() = Windows.Forms.DialogResult.OK) Then
@@ -446,7 +446,7 @@ Partial Public Class MainForm
             ' Unregistered copies get a resource suffix in the title, and a warning box further
             ' down.
             If moBTExplorer.RegisztraltVerzio = False Then
-                Me.Text = Me.Text & " " & My.Resources.Resources._41 & " " ''UNREGISTERED VERSION'
+                Me.Text = Me.Text & " " & My.Resources.Resources.UnregisteredVersion & " " ''UNREGISTERED VERSION'
             End If
             ' These five tab pages are removed from TabMain at every start, so the user never sees
             ' them; their controls and handlers still exist.
@@ -459,11 +459,11 @@ Partial Public Class MainForm
             ' An empty BTRadioId (VB's = also counts Nothing as equal to "") triggers a warning
             ' box, but loading carries on.
             If moBTExplorer.BTRadioId = "" Then
-                MessageBox.Show(My.Resources.Resources._49, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(My.Resources.Resources.BTRadioNemTalalhato, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
 
             If moBTExplorer.RegisztraltVerzio = False Then
-                MessageBox.Show(My.Resources.Resources._1, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(My.Resources.Resources.NemRegisztraltVerzioFigyelmeztetes, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
 
         Catch ex As Exception
@@ -527,7 +527,7 @@ Partial Public Class MainForm
     Private Sub btnHangUzenetModositasa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHangUzenetModositasa.Click
         Try
             If lstHangUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources.Resources._13, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.NincsKivalasztottUzenet, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
@@ -538,12 +538,12 @@ Partial Public Class MainForm
 
             oBTHangUzenet = moBTExplorer.GetHangUzenet(_selectedHangUzenetId)
             If oBTHangUzenet Is Nothing Then
-                MessageBox.Show(My.Resources.Resources._14, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.KivalasztottUzenetNemTalalhato, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
             Dim oHangUzenetForm As New HangUzenetForm
-            oHangUzenetForm.Text = My.Resources.Resources._42 ' "Hang üzenet módosítása"
+            oHangUzenetForm.Text = My.Resources.Resources.HangUzenetModositasa ' "Hang üzenet módosítása"
             oHangUzenetForm.oBTHangUzenet = oBTHangUzenet
             oHangUzenetForm.oBTExplorer = moBTExplorer
             If (oHangUzenetForm.ShowDialog() = Windows.Forms.DialogResult.OK) Then
@@ -575,7 +575,7 @@ Partial Public Class MainForm
     Private Sub btnHangUzenetLejatszas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHangUzenetLejatszas.Click
         Try
             If lstHangUzenetek.SelectedItems.Count = 0 Then
-                MessageBox.Show(My.Resources.Resources._15, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.NincsKivalasztottLejatszandoHangUzenet, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
@@ -588,7 +588,7 @@ Partial Public Class MainForm
             ' information box instead of a player.
             oBTHangUzenet = moBTExplorer.GetHangUzenet(_selectedHangUzenetId)
             If oBTHangUzenet Is Nothing Then
-                MessageBox.Show(My.Resources.Resources._16, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.Resources.KivalasztottHangUzenetNemTalalhato, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
@@ -679,7 +679,7 @@ Partial Public Class MainForm
             moBTExplorer.SetBeallitasok(oBeallitasok)
 
             BeallitasokTabFrissitese()
-            MessageBox.Show(My.Resources.Resources._17, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+            MessageBox.Show(My.Resources.Resources.TermekkulcsMentve, modMain.GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Catch ex As Exception
             Throw New Exception(Me.GetType.ToString & ".btnSaveRegisztracio_Click}" & ex.Message)
         End Try
@@ -739,7 +739,7 @@ Partial Public Class MainForm
     Private Sub btnUjNevjegyUzenet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUjNevjegyUzenet.Click
         Try
             Dim oNevjegyUzenetForm As New NevjegyUzenetForm
-            oNevjegyUzenetForm.Text = My.Resources.Resources._43 'Új név/dátum üzenet"
+            oNevjegyUzenetForm.Text = My.Resources.Resources.UjNevjegyUzenet 'Új név/dátum üzenet"
             oNevjegyUzenetForm.oBTNevjegyUzenet = New clsBTNevjegyUzenet
             oNevjegyUzenetForm.oBTExplorer = moBTExplorer
             If (oNevjegyUzenetForm.ShowDialog() = Windows.Forms.DialogResult.OK) Then

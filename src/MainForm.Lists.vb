@@ -60,7 +60,7 @@ Partial Public Class MainForm
             Me.lstBTDevices.View = eCurView
 
             ' An empty collection leaves the list cleared, and the count label then reads "0 "
-            ' followed by resource _26.
+            ' followed by resource JelenlevoEszkoz.
             For Each objBTDevice In colBTDevices
 
                 ObjListItem = New ListViewItem
@@ -93,13 +93,14 @@ Partial Public Class MainForm
             ' The progress text is cleared because the search has ended; the Refresh calls below
             ' repaint it at once.
             Me.lblBDDeviceSearchingProgress.Text = ""
-            ' Counts of zero and one share resource _26, and two or more use _27. For example, 3
-            ' devices gives "3 " & _27 and 1 device gives "1 " & _26.
+            ' Counts of zero and one share resource JelenlevoEszkoz, and two or more use
+            ' JelenlevoEszkozok. For example, 3 devices gives "3 " & JelenlevoEszkozok and 1 device
+            ' gives "1 " & JelenlevoEszkoz.
             Select Case colBTDevices.Count
                 Case 0, 1
-                    Me.lblJelenlevoEszkozokSzama.Text = colBTDevices.Count & " " & My.Resources._26
+                    Me.lblJelenlevoEszkozokSzama.Text = colBTDevices.Count & " " & My.Resources.JelenlevoEszkoz
                 Case Else
-                    Me.lblJelenlevoEszkozokSzama.Text = colBTDevices.Count & " " & My.Resources._27
+                    Me.lblJelenlevoEszkozokSzama.Text = colBTDevices.Count & " " & My.Resources.JelenlevoEszkozok
             End Select
 
             ' Refresh repaints the labels immediately instead of waiting for the next paint cycle.
@@ -163,9 +164,9 @@ Partial Public Class MainForm
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.sKozonsegesFileUzenetMegjegyzes))
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.dtErvenyessegKezdete))
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.dtErvenyessegVege))
-                ' IIf evaluates both resource strings and picks _47 for an active message and _48
+                ' IIf evaluates both resource strings and picks Aktiv for an active message and Inaktiv
                 ' otherwise.
-                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources._47, My.Resources._48)))
+                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources.Aktiv, My.Resources.Inaktiv)))
                 Me.lstKozonsegesFileUzenetek.Items.Add(LstItm)
                 If objUzenet.bAktiv Then
                     ' A row is green only when the message is active and now lies between the
@@ -202,7 +203,7 @@ Partial Public Class MainForm
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.sUzenetSzovege))
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.dtErvenyessegKezdete))
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.dtErvenyessegVege))
-                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources._47, My.Resources._48)))
+                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources.Aktiv, My.Resources.Inaktiv)))
                 Me.lstSzovegesUzenetek.Items.Add(LstItm)
                 If objUzenet.bAktiv Then
                     ' Same validity test as the file list: active, started, and not more than one
@@ -235,7 +236,7 @@ Partial Public Class MainForm
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.GetCompany))
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.dtErvenyessegKezdete))
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.dtErvenyessegVege))
-                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources._47, My.Resources._48)))
+                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources.Aktiv, My.Resources.Inaktiv)))
 
                 Me.lstNevjegyUzenetek.Items.Add(LstItm)
                 If objUzenet.bAktiv Then
@@ -373,7 +374,7 @@ Partial Public Class MainForm
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.sKepesUzenetMegjegyzes))
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.dtErvenyessegKezdete))
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.dtErvenyessegVege))
-                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources._47, My.Resources._48)))
+                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources.Aktiv, My.Resources.Inaktiv)))
 
                 Me.lstKepesUzenetek.Items.Add(LstItm)
                 If objUzenet.bAktiv Then
@@ -406,7 +407,7 @@ Partial Public Class MainForm
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.sHangUzenetMegjegyzes))
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.dtErvenyessegKezdete))
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, objUzenet.dtErvenyessegVege))
-                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources._47, My.Resources._48)))
+                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources.Aktiv, My.Resources.Inaktiv)))
 
                 Me.lstHangUzenetek.Items.Add(LstItm)
                 If objUzenet.bAktiv Then
@@ -440,7 +441,7 @@ Partial Public Class MainForm
                 ' shows its time as "14:05:00".
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, Format(objUzenet.dtErvenyessegKezdete, "yyyy.MM.dd. HH:mm:ss")))
                 LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, Format(objUzenet.dtErvenyessegVege, "yyyy.MM.dd. HH:mm:ss")))
-                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources._47, My.Resources._48)))
+                LstItm.SubItems.Add(New ListViewItem.ListViewSubItem(LstItm, IIf(objUzenet.bAktiv, My.Resources.Aktiv, My.Resources.Inaktiv)))
 
                 Me.lstKerhetoHangUzenetek.Items.Add(LstItm)
                 If objUzenet.bAktiv Then

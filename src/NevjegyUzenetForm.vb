@@ -92,11 +92,11 @@ Public Class NevjegyUzenetForm
             ' The test compares against "" without trimming, so only a completely empty box stops
             ' the save here; the same holds for the last name below.
             If Me.txtFirstName.Text = "" Then
-                MessageBox.Show(My.Resources._23, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.KeresztnevHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             If Me.txtLastName.Text = "" Then
-                MessageBox.Show(My.Resources._24, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.VezeteknevHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             ' The trimmed text is written back into the box, so both the file-name check and the
@@ -104,12 +104,12 @@ Public Class NevjegyUzenetForm
             ' abc " is saved as "abc".
             Me.txtVisibleIdentifier.Text = Trim(Me.txtVisibleIdentifier.Text)
             If Trim(Me.txtVisibleIdentifier.Text) = "" Then
-                MessageBox.Show(My.Resources._9, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.VisibleIdHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             ' The visible identifier must also pass IsValidFileName before anything is saved.
             If Not IsValidFileName(Me.txtVisibleIdentifier.Text) Then
-                MessageBox.Show(My.Resources._10, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.VisibleIdNemFileNev, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 

@@ -87,7 +87,7 @@ Public Class SzovegesUzenetForm
             ' Only a truly empty text is rejected here. Text made only of spaces passes, unlike
             ' the identifier.
             If txtUzenetSzovege.Text = "" Then
-                MessageBox.Show(My.Resources._25, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.UzenetSzovegeHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
@@ -95,12 +95,12 @@ Public Class SzovegesUzenetForm
             ' trailing spaces.
             txtVisibleIdentifier.Text = Trim(txtVisibleIdentifier.Text)
             If Trim(txtVisibleIdentifier.Text) = "" Then
-                MessageBox.Show(My.Resources._9, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.VisibleIdHianyzik, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
             If Not IsValidFileName(txtVisibleIdentifier.Text) Then
-                MessageBox.Show(My.Resources._10, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(My.Resources.VisibleIdNemFileNev, GetMessageBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 

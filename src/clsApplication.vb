@@ -73,7 +73,7 @@ Public Class clsApplication
             ' Any exception from creation, startup or the modal session lands here; the entry
             ' joins the type name, the method name and the original message.
             moEventLogger.LogError(New Exception(Me.GetType.ToString & ".StartApplication}" & ex.Message))
-            MessageBox.Show(My.Resources._2, GetMessageBoxCaption, _
+            MessageBox.Show(My.Resources.SulyosHibaProgramLeall, GetMessageBoxCaption, _
                                                                 MessageBoxButtons.OK, _
                                                                 MessageBoxIcon.Error)
             moEventLogger.LogInformation(System.Windows.Forms.Application.ProductName & " leállt.")
@@ -98,7 +98,7 @@ Public Class clsApplication
         ' the error is shown.
         moMainForm.Enabled = False
         moBTExplorer.StopExplorer()
-        MessageBox.Show(My.Resources._2, GetMessageBoxCaption, _
+        MessageBox.Show(My.Resources.SulyosHibaProgramLeall, GetMessageBoxCaption, _
                                                                 MessageBoxButtons.OK, _
                                                                 MessageBoxIcon.Error)
         moEventLogger.LogInformation(System.Windows.Forms.Application.ProductName & " leállt.")
@@ -116,7 +116,7 @@ Public Class clsApplication
         moEventLogger.LogError(New Exception(Me.GetType.ToString & ".moBTExplorer_SearchBTRadiosException}" & ex.Message))
         moMainForm.Enabled = False
         moBTExplorer.StopExplorer()
-        MessageBox.Show(My.Resources._2, GetMessageBoxCaption, _
+        MessageBox.Show(My.Resources.SulyosHibaProgramLeall, GetMessageBoxCaption, _
                                                                 MessageBoxButtons.OK, _
                                                                 MessageBoxIcon.Error)
         moEventLogger.LogInformation(System.Windows.Forms.Application.ProductName & " leállt.")

@@ -44,297 +44,297 @@ Namespace My.Resources
             End Set
         End Property
 
-        Friend ReadOnly Property _1() As String
+        Friend ReadOnly Property NemRegisztraltVerzioFigyelmeztetes() As String
             Get
-                Return ResourceManager.GetString("_1", resourceCulture)
+                Return ResourceManager.GetString("NemRegisztraltVerzioFigyelmeztetes", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _10() As String
+        Friend ReadOnly Property VisibleIdNemFileNev() As String
             Get
-                Return ResourceManager.GetString("_10", resourceCulture)
+                Return ResourceManager.GetString("VisibleIdNemFileNev", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _11() As String
+        Friend ReadOnly Property KozonsegesFileUzenetMegjegyzesHianyzik() As String
             Get
-                Return ResourceManager.GetString("_11", resourceCulture)
+                Return ResourceManager.GetString("KozonsegesFileUzenetMegjegyzesHianyzik", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _12() As String
+        Friend ReadOnly Property KozonsegesFileHianyzik() As String
             Get
-                Return ResourceManager.GetString("_12", resourceCulture)
+                Return ResourceManager.GetString("KozonsegesFileHianyzik", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _13() As String
+        Friend ReadOnly Property NincsKivalasztottUzenet() As String
             Get
-                Return ResourceManager.GetString("_13", resourceCulture)
+                Return ResourceManager.GetString("NincsKivalasztottUzenet", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _14() As String
+        Friend ReadOnly Property KivalasztottUzenetNemTalalhato() As String
             Get
-                Return ResourceManager.GetString("_14", resourceCulture)
+                Return ResourceManager.GetString("KivalasztottUzenetNemTalalhato", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _15() As String
+        Friend ReadOnly Property NincsKivalasztottLejatszandoHangUzenet() As String
             Get
-                Return ResourceManager.GetString("_15", resourceCulture)
+                Return ResourceManager.GetString("NincsKivalasztottLejatszandoHangUzenet", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _16() As String
+        Friend ReadOnly Property KivalasztottHangUzenetNemTalalhato() As String
             Get
-                Return ResourceManager.GetString("_16", resourceCulture)
+                Return ResourceManager.GetString("KivalasztottHangUzenetNemTalalhato", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _17() As String
+        Friend ReadOnly Property TermekkulcsMentve() As String
             Get
-                Return ResourceManager.GetString("_17", resourceCulture)
+                Return ResourceManager.GetString("TermekkulcsMentve", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _18() As String
+        Friend ReadOnly Property NincsKivalasztottNevjegyUzenet() As String
             Get
-                Return ResourceManager.GetString("_18", resourceCulture)
+                Return ResourceManager.GetString("NincsKivalasztottNevjegyUzenet", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _19() As String
+        Friend ReadOnly Property KivalasztottNevjegyUzenetNemTalalhato() As String
             Get
-                Return ResourceManager.GetString("_19", resourceCulture)
+                Return ResourceManager.GetString("KivalasztottNevjegyUzenetNemTalalhato", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _2() As String
+        Friend ReadOnly Property SulyosHibaProgramLeall() As String
             Get
-                Return ResourceManager.GetString("_2", resourceCulture)
+                Return ResourceManager.GetString("SulyosHibaProgramLeall", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _20() As String
+        Friend ReadOnly Property UzenetKuldesiBeallitasokMentve() As String
             Get
-                Return ResourceManager.GetString("_20", resourceCulture)
+                Return ResourceManager.GetString("UzenetKuldesiBeallitasokMentve", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _21() As String
+        Friend ReadOnly Property KampanyUjrainditasMegerosites() As String
             Get
-                Return ResourceManager.GetString("_21", resourceCulture)
+                Return ResourceManager.GetString("KampanyUjrainditasMegerosites", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _22() As String
+        Friend ReadOnly Property UzenetTorlesMegerosites() As String
             Get
-                Return ResourceManager.GetString("_22", resourceCulture)
+                Return ResourceManager.GetString("UzenetTorlesMegerosites", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _23() As String
+        Friend ReadOnly Property KeresztnevHianyzik() As String
             Get
-                Return ResourceManager.GetString("_23", resourceCulture)
+                Return ResourceManager.GetString("KeresztnevHianyzik", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _24() As String
+        Friend ReadOnly Property VezeteknevHianyzik() As String
             Get
-                Return ResourceManager.GetString("_24", resourceCulture)
+                Return ResourceManager.GetString("VezeteknevHianyzik", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _25() As String
+        Friend ReadOnly Property UzenetSzovegeHianyzik() As String
             Get
-                Return ResourceManager.GetString("_25", resourceCulture)
+                Return ResourceManager.GetString("UzenetSzovegeHianyzik", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _26() As String
+        Friend ReadOnly Property JelenlevoEszkoz() As String
             Get
-                Return ResourceManager.GetString("_26", resourceCulture)
+                Return ResourceManager.GetString("JelenlevoEszkoz", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _27() As String
+        Friend ReadOnly Property JelenlevoEszkozok() As String
             Get
-                Return ResourceManager.GetString("_27", resourceCulture)
+                Return ResourceManager.GetString("JelenlevoEszkozok", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _28() As String
+        Friend ReadOnly Property Folyamatban() As String
             Get
-                Return ResourceManager.GetString("_28", resourceCulture)
+                Return ResourceManager.GetString("Folyamatban", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _29() As String
+        Friend ReadOnly Property SzovegesUzenetTipus() As String
             Get
-                Return ResourceManager.GetString("_29", resourceCulture)
+                Return ResourceManager.GetString("SzovegesUzenetTipus", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _3() As String
+        Friend ReadOnly Property HangUzenetMegjegyzesHianyzik() As String
             Get
-                Return ResourceManager.GetString("_3", resourceCulture)
+                Return ResourceManager.GetString("HangUzenetMegjegyzesHianyzik", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _30() As String
+        Friend ReadOnly Property KepesUzenetTipus() As String
             Get
-                Return ResourceManager.GetString("_30", resourceCulture)
+                Return ResourceManager.GetString("KepesUzenetTipus", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _31() As String
+        Friend ReadOnly Property HangUzenetTipus() As String
             Get
-                Return ResourceManager.GetString("_31", resourceCulture)
+                Return ResourceManager.GetString("HangUzenetTipus", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _32() As String
+        Friend ReadOnly Property NevjegyUzenetTipus() As String
             Get
-                Return ResourceManager.GetString("_32", resourceCulture)
+                Return ResourceManager.GetString("NevjegyUzenetTipus", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _33() As String
+        Friend ReadOnly Property KozonsegesFileUzenetTipus() As String
             Get
-                Return ResourceManager.GetString("_33", resourceCulture)
+                Return ResourceManager.GetString("KozonsegesFileUzenetTipus", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _34() As String
+        Friend ReadOnly Property DarabSikeresUzenetKuldes() As String
             Get
-                Return ResourceManager.GetString("_34", resourceCulture)
+                Return ResourceManager.GetString("DarabSikeresUzenetKuldes", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _35() As String
+        Friend ReadOnly Property DarabUzenetKuldesAlatt() As String
             Get
-                Return ResourceManager.GetString("_35", resourceCulture)
+                Return ResourceManager.GetString("DarabUzenetKuldesAlatt", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _36() As String
+        Friend ReadOnly Property UjSzovegesUzenet() As String
             Get
-                Return ResourceManager.GetString("_36", resourceCulture)
+                Return ResourceManager.GetString("UjSzovegesUzenet", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _37() As String
+        Friend ReadOnly Property SzovegesUzenetModositasa() As String
             Get
-                Return ResourceManager.GetString("_37", resourceCulture)
+                Return ResourceManager.GetString("SzovegesUzenetModositasa", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _38() As String
+        Friend ReadOnly Property UjKepesUzenet() As String
             Get
-                Return ResourceManager.GetString("_38", resourceCulture)
+                Return ResourceManager.GetString("UjKepesUzenet", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _39() As String
+        Friend ReadOnly Property KepesUzenetModositasa() As String
             Get
-                Return ResourceManager.GetString("_39", resourceCulture)
+                Return ResourceManager.GetString("KepesUzenetModositasa", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _4() As String
+        Friend ReadOnly Property HangFileHianyzik() As String
             Get
-                Return ResourceManager.GetString("_4", resourceCulture)
+                Return ResourceManager.GetString("HangFileHianyzik", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _40() As String
+        Friend ReadOnly Property UjKerhetoHangUzenet() As String
             Get
-                Return ResourceManager.GetString("_40", resourceCulture)
+                Return ResourceManager.GetString("UjKerhetoHangUzenet", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _41() As String
+        Friend ReadOnly Property UnregisteredVersion() As String
             Get
-                Return ResourceManager.GetString("_41", resourceCulture)
+                Return ResourceManager.GetString("UnregisteredVersion", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _42() As String
+        Friend ReadOnly Property HangUzenetModositasa() As String
             Get
-                Return ResourceManager.GetString("_42", resourceCulture)
+                Return ResourceManager.GetString("HangUzenetModositasa", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _43() As String
+        Friend ReadOnly Property UjNevjegyUzenet() As String
             Get
-                Return ResourceManager.GetString("_43", resourceCulture)
+                Return ResourceManager.GetString("UjNevjegyUzenet", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _44() As String
+        Friend ReadOnly Property NevjegyUzenetModositasa() As String
             Get
-                Return ResourceManager.GetString("_44", resourceCulture)
+                Return ResourceManager.GetString("NevjegyUzenetModositasa", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _45() As String
+        Friend ReadOnly Property UjKozonsegesFileUzenet() As String
             Get
-                Return ResourceManager.GetString("_45", resourceCulture)
+                Return ResourceManager.GetString("UjKozonsegesFileUzenet", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _46() As String
+        Friend ReadOnly Property KozonsegesFileUzenetModositasa() As String
             Get
-                Return ResourceManager.GetString("_46", resourceCulture)
+                Return ResourceManager.GetString("KozonsegesFileUzenetModositasa", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _47() As String
+        Friend ReadOnly Property Aktiv() As String
             Get
-                Return ResourceManager.GetString("_47", resourceCulture)
+                Return ResourceManager.GetString("Aktiv", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _48() As String
+        Friend ReadOnly Property Inaktiv() As String
             Get
-                Return ResourceManager.GetString("_48", resourceCulture)
+                Return ResourceManager.GetString("Inaktiv", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _49() As String
+        Friend ReadOnly Property BTRadioNemTalalhato() As String
             Get
-                Return ResourceManager.GetString("_49", resourceCulture)
+                Return ResourceManager.GetString("BTRadioNemTalalhato", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _5() As String
+        Friend ReadOnly Property HangUzenetVisibleIdHianyzik() As String
             Get
-                Return ResourceManager.GetString("_5", resourceCulture)
+                Return ResourceManager.GetString("HangUzenetVisibleIdHianyzik", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _6() As String
+        Friend ReadOnly Property HangUzenetVisibleIdNemFileNev() As String
             Get
-                Return ResourceManager.GetString("_6", resourceCulture)
+                Return ResourceManager.GetString("HangUzenetVisibleIdNemFileNev", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _7() As String
+        Friend ReadOnly Property KepesUzenetMegjegyzesHianyzik() As String
             Get
-                Return ResourceManager.GetString("_7", resourceCulture)
+                Return ResourceManager.GetString("KepesUzenetMegjegyzesHianyzik", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _8() As String
+        Friend ReadOnly Property KepFileHianyzik() As String
             Get
-                Return ResourceManager.GetString("_8", resourceCulture)
+                Return ResourceManager.GetString("KepFileHianyzik", resourceCulture)
             End Get
         End Property
 
-        Friend ReadOnly Property _9() As String
+        Friend ReadOnly Property VisibleIdHianyzik() As String
             Get
-                Return ResourceManager.GetString("_9", resourceCulture)
+                Return ResourceManager.GetString("VisibleIdHianyzik", resourceCulture)
             End Get
         End Property
     End Module
