@@ -114,12 +114,12 @@ Public Class clsThreadHangUzenetKuldes
             ' id, so each send gets its own folder under StartupPath\0.
             sDirectory = cHangUzenetPrefix & Format(Now(), "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & moHangUzenet.iUzenetId
 
-            If Not System.IO.Directory.Exists(Application.StartupPath & "\0\" & sDirectory) Then
-                IO.Directory.CreateDirectory(Application.StartupPath & "\0\" & sDirectory)
+            If Not System.IO.Directory.Exists(Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory) Then
+                IO.Directory.CreateDirectory(Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory)
             End If
 
             ' The file written and sent is named sVisibleId plus the original extension.
-            sFileNameWithPath = Application.StartupPath & "\0\" & sDirectory & "\" & moHangUzenet.sVisibleId & sFileExtension
+            sFileNameWithPath = Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory & "\" & moHangUzenet.sVisibleId & sFileExtension
 
             File.WriteAllBytes(sFileNameWithPath, moHangUzenet.oHangFile)
             mdtSendStartTime = Now()
@@ -129,7 +129,7 @@ Public Class clsThreadHangUzenetKuldes
             ' succeeds once the file is gone and the folder is empty.
             Try
                 File.Delete(sFileNameWithPath)
-                System.IO.Directory.Delete(Application.StartupPath & "\0\" & sDirectory)
+                System.IO.Directory.Delete(Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory)
             Catch oEx
             End Try
 

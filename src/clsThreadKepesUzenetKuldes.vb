@@ -109,13 +109,13 @@ Public Class clsThreadKepesUzenetKuldes
             ' StartupPath\0.
             sDirectory = cKepesUzenetPrefix & Format(Now(), "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & moKepesUzenet.iUzenetId
 
-            If Not System.IO.Directory.Exists(Application.StartupPath & "\0\" & sDirectory) Then
-                IO.Directory.CreateDirectory(Application.StartupPath & "\0\" & sDirectory)
+            If Not System.IO.Directory.Exists(Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory) Then
+                IO.Directory.CreateDirectory(Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory)
             End If
 
             ' The file on disk, and so the one sent, is named sVisibleId with the original
             ' extension.
-            sFileNameWithPath = Application.StartupPath & "\0\" & sDirectory & "\" & moKepesUzenet.sVisibleId & sFileExtension
+            sFileNameWithPath = Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory & "\" & moKepesUzenet.sVisibleId & sFileExtension
 
             File.WriteAllBytes(sFileNameWithPath, moKepesUzenet.oImage)
             mdtSendStartTime = Now()
@@ -125,7 +125,7 @@ Public Class clsThreadKepesUzenetKuldes
             ' Statusz; the folder delete needs the folder to be empty.
             Try
                 File.Delete(sFileNameWithPath)
-                System.IO.Directory.Delete(Application.StartupPath & "\0\" & sDirectory)
+                System.IO.Directory.Delete(Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory)
             Catch oEx
             End Try
 

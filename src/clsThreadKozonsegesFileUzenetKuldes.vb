@@ -110,13 +110,13 @@ Public Class clsThreadKozonsegesFileUzenetKuldes
             ' separate folder below StartupPath\0.
             sDirectory = cKozonsegesFileUzenetPrefix & Format(Now(), "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & moKozonsegesFileUzenet.iUzenetId
 
-            If Not System.IO.Directory.Exists(Application.StartupPath & "\0\" & sDirectory) Then
-                IO.Directory.CreateDirectory(Application.StartupPath & "\0\" & sDirectory)
+            If Not System.IO.Directory.Exists(Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory) Then
+                IO.Directory.CreateDirectory(Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory)
             End If
 
             ' Name on disk is sVisibleId followed by the original extension, and SendFile gets
             ' this full path.
-            sFileNameWithPath = Application.StartupPath & "\0\" & sDirectory & "\" & moKozonsegesFileUzenet.sVisibleId & sFileExtension
+            sFileNameWithPath = Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory & "\" & moKozonsegesFileUzenet.sVisibleId & sFileExtension
 
             File.WriteAllBytes(sFileNameWithPath, moKozonsegesFileUzenet.oKozonsegesFile)
             mdtSendStartTime = Now()
@@ -126,7 +126,7 @@ Public Class clsThreadKozonsegesFileUzenetKuldes
             ' after the file has been removed and the folder is empty.
             Try
                 File.Delete(sFileNameWithPath)
-                System.IO.Directory.Delete(Application.StartupPath & "\0\" & sDirectory)
+                System.IO.Directory.Delete(Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sDirectory)
             Catch oEx
             End Try
 

@@ -134,13 +134,13 @@ Public Class clsThreadNevjegyUzenetKuldes
             sSegedkonyvtar = "3" & Format(Now, "yyyyMMddHHmmss") & "_" & msBTDeviceAddress & "_" & CType(miNevjegyUzenetId, String)
             ' The Exists check guards CreateDirectory; the name only repeats for the same device
             ' and message within the same second.
-            If Not System.IO.Directory.Exists(Windows.Forms.Application.StartupPath & "\0\" & sSegedkonyvtar) Then
-                System.IO.Directory.CreateDirectory(Windows.Forms.Application.StartupPath & "\0\" & sSegedkonyvtar)
+            If Not System.IO.Directory.Exists(Windows.Forms.Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sSegedkonyvtar) Then
+                System.IO.Directory.CreateDirectory(Windows.Forms.Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sSegedkonyvtar)
             End If
 
             ' The file is named after the visible id with a .vcf extension. The stored text is
             ' written as given, and WriteAllText replaces any file of the same name.
-            sFileName = Windows.Forms.Application.StartupPath & "\0\" & sSegedkonyvtar & "\" & msNevjegyUzenetVisibleId & ".vcf"
+            sFileName = Windows.Forms.Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sSegedkonyvtar & "\" & msNevjegyUzenetVisibleId & ".vcf"
             System.IO.File.WriteAllText(sFileName, msNevjegyUzenetSzovege)
             ' The start and end times bracket only SendFile, so mdtSendEndTime minus
             ' mdtSendStartTime is the transfer time without the file writing.
@@ -153,7 +153,7 @@ Public Class clsThreadNevjegyUzenetKuldes
                 ' moException nor changes Statusz. The non-recursive Directory.Delete needs an
                 ' empty folder, which holds once its single file is gone.
                 System.IO.File.Delete(sFileName)
-                System.IO.Directory.Delete(Windows.Forms.Application.StartupPath & "\0\" & sSegedkonyvtar)
+                System.IO.Directory.Delete(Windows.Forms.Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sSegedkonyvtar)
             Catch ex As Exception
             End Try
 

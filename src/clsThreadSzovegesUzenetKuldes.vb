@@ -157,13 +157,13 @@ Public Class clsThreadSzovegesUzenetKuldes
             ' the address, "_" and the message id. The leading "1" differs from the business-card
             ' sender's "3", so the two kinds of send never collide; the name only repeats for the
             ' same device and message within one second.
-            If Not System.IO.Directory.Exists(Windows.Forms.Application.StartupPath & "\0\" & sSegedkonyvtar) Then
-                System.IO.Directory.CreateDirectory(Windows.Forms.Application.StartupPath & "\0\" & sSegedkonyvtar)
+            If Not System.IO.Directory.Exists(Windows.Forms.Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sSegedkonyvtar) Then
+                System.IO.Directory.CreateDirectory(Windows.Forms.Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sSegedkonyvtar)
             End If
 
             ' The file name is the visible id plus .txt. WriteAllText replaces an existing file of
             ' that name.
-            sFileName = Windows.Forms.Application.StartupPath & "\0\" & sSegedkonyvtar & "\" & msSzovegesUzenetVisibleId & ".txt"
+            sFileName = Windows.Forms.Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sSegedkonyvtar & "\" & msSzovegesUzenetVisibleId & ".txt"
             System.IO.File.WriteAllText(sFileName, msSzovegesUzenetSzovege)
             ' These two times bracket only SendFile, so their difference is the transfer time
             ' alone.
@@ -178,7 +178,7 @@ Public Class clsThreadSzovegesUzenetKuldes
                 ' Statusz. Deleting the file first leaves the folder empty, which the
                 ' non-recursive Directory.Delete requires.
                 System.IO.File.Delete(sFileName)
-                System.IO.Directory.Delete(Windows.Forms.Application.StartupPath & "\0\" & sSegedkonyvtar)
+                System.IO.Directory.Delete(Windows.Forms.Application.StartupPath & "\" & cKuldottUzenetekRootFolder & "\" & sSegedkonyvtar)
             Catch ex As Exception
             End Try
 
